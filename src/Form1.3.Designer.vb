@@ -1,0 +1,56 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ContextMenuPictureSelect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuPositionSelect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuSoundTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 削除ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents DefultRowSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label_Schedule_chenge As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents TrackPictureAreaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItemAllRowDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_Tracking As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents DeleteTrackPictureAreaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox1a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox3a As System.Windows.Forms.PictureBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox12a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox11a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox10a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox9a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox8a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox7a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox5a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox4a As System.Windows.Forms.PictureBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox15a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox14a As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox13a As System.Windows.Forms.PictureBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+End Class
