@@ -132,7 +132,7 @@ Public Class Checking_form
             Case ""
                 ' The image is disposed right after drawing because Image.FromFile keeps the file
                 ' locked until then.
-                Dim img As Image = Image.FromFile(Form1.FilePath01 & "data\System\Target\" & Form1.MyDataGridView1.Item(29, ii).Value & ".bmp")
+                Dim img As Image = Image.FromFile(Form1.FilePath01 & "data/System/Target/" & Form1.MyDataGridView1.Item(29, ii).Value & ".bmp")
                 _Graphics2.DrawImage(img, pic_X_step1_edit, pic_Y_step1_edit, pic_W_step1_edit, pic_H_step1_edit)
 
                 img.Dispose()
@@ -151,7 +151,7 @@ Public Class Checking_form
                 Label1.Visible = True
                 Label1.Location = New Point(pic_X_step1_edit, pic_Y_step1_edit - 18)
             Case "Sub"
-                Dim img As Image = Image.FromFile(Form1.FilePath01 & "data\System\Target\" & Form1.MyDataGridView1.Item(29, ii).Value & ".bmp")
+                Dim img As Image = Image.FromFile(Form1.FilePath01 & "data/System/Target/" & Form1.MyDataGridView1.Item(29, ii).Value & ".bmp")
                 _Graphics2.DrawImage(img, pic_X_step1_edit, pic_Y_step1_edit, pic_W_step1_edit, pic_H_step1_edit)
                 img.Dispose()
                 Dim p1 As Pen = New Pen(Color.Blue, 4)

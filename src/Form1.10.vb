@@ -40,10 +40,10 @@ Partial Public Class Form1
             If SelectIndex + 1 = MyDataGridView1.RowCount Then
                 ' The image name is read from column 29 before RemoveAt, because that row's values
                 ' are gone afterwards. The same order is used at every delete below.
-                IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
+                IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
                 MyDataGridView1.Rows.RemoveAt(SelectIndex)
             ElseIf MyDataGridView1.Item(7, SelectIndex + 1).Value = "" Then
-                IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
+                IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
                 MyDataGridView1.Rows.RemoveAt(SelectIndex)
             Else
                 ' Scans forward for the next head row. If none is found before the end, i stops at
@@ -68,18 +68,18 @@ Partial Public Class Form1
                 ' it.
                 For i = i - 1 To 0 Step -1
                     If MyDataGridView1.Item(7, i).Value <> "" Then
-                        IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, i).Value & ".bmp")
+                        IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
                         MyDataGridView1.Rows.RemoveAt(i)
                     Else
                         Exit For
                     End If
                 Next
                 ' i is now the selected head row, deleted last after the rows that follow it.
-                IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, i).Value & ".bmp")
+                IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
                 MyDataGridView1.Rows.RemoveAt(i)
             End If
         Else
-            IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
+            IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
             MyDataGridView1.Rows.RemoveAt(SelectIndex)
         End If
 
@@ -111,7 +111,7 @@ Partial Public Class Form1
         ' its image file is not deleted. Going from the bottom up keeps the lower indexes valid
         ' while rows are removed.
         For i = MyDataGridView1.RowCount - 2 To 0 Step -1
-            IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, i).Value & ".bmp")
+            IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
             MyDataGridView1.Rows.RemoveAt(i)
         Next
 
@@ -166,7 +166,7 @@ Partial Public Class Form1
         Dim objOpenFile As New OpenFileDialog
 
         objOpenFile.FileName = "Defult.mp3"
-        objOpenFile.InitialDirectory = FilePath01 & "data\Sound\"
+        objOpenFile.InitialDirectory = FilePath01 & "data/Sound/"
         objOpenFile.Filter = "サウンドファイル(*.mp3;*.mid;*.wav)|*.mp3;*.mid;*.wav"
         objOpenFile.FilterIndex = 0
         objOpenFile.Title = "サウンドファイルを選択してください"
@@ -179,8 +179,8 @@ Partial Public Class Form1
             Dim dresult As DialogResult
 
             ' A file picked from data\Sound\ itself is used as it is, with no copy.
-            If objOpenFile.FileName = FilePath01 & "data\Sound\" & objOpenFile.SafeFileName Then
-            ElseIf IO.File.Exists(FilePath01 & "data\Sound\" & objOpenFile.SafeFileName) Then
+            If objOpenFile.FileName = FilePath01 & "data/Sound/" & objOpenFile.SafeFileName Then
+            ElseIf IO.File.Exists(FilePath01 & "data/Sound/" & objOpenFile.SafeFileName) Then
                 dresult = MessageBox.Show("同じ名前のSoundファイルが既に存在します。同じファイルを使用しますか？", "質問",
                     MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
 
@@ -196,7 +196,7 @@ Partial Public Class Form1
             Else
                 ' The copy only runs when no file of that name exists in data\Sound\, so the
                 ' overwrite flag never replaces anything here.
-                IO.File.Copy(objOpenFile.FileName, FilePath01 & "data\Sound\" & objOpenFile.SafeFileName, True)
+                IO.File.Copy(objOpenFile.FileName, FilePath01 & "data/Sound/" & objOpenFile.SafeFileName, True)
             End If
 
             ' Only the file name is stored in column 50, so the sound must stay in data\Sound\

@@ -9,7 +9,6 @@ Partial Public Class Form1
     Private ImageStock() As Bitmap
     '現在位置について判定する検索エリア（X、Y、幅、高さ）
 
-    Private Const MOUSEEVENTF_MIDDLEDOWN As Integer = 32
 
     Private Sub SerchPicturesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SerchPicturesToolStripMenuItem.Click
 
@@ -54,7 +53,7 @@ Partial Public Class Form1
         ' row's column 29 file must load.
         ReDim ImageStock(MyDataGridView1.RowCount - 1)
         For i = 0 To MyDataGridView1.RowCount - 1
-            ImageStock(i) = Bitmap.FromFile(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, i).Value & ".bmp")
+            ImageStock(i) = Bitmap.FromFile(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
         Next i
 
         SearchX0 = 0
@@ -172,7 +171,7 @@ Partial Public Class Form1
         Dim ClickAccu As Integer = Integer.Parse(MyDataGridView1.Item(23, R1).Value)
 
         'テストデータの比較画像を取得
-        Dim BMPd2 As New Bitmap(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, R1).Value & ".bmp")
+        Dim BMPd2 As New Bitmap(CStr(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, R1).Value & ".bmp"))
 
         'テストデータから指定された場所から取得した画像を取得
         Dim myBitmap As New Bitmap(DW, DH)

@@ -485,7 +485,7 @@ Partial Public Class Form1
         ' The path is built by plain concatenation, so FilePath01 must end with a backslash.
         ' Process.Start opens the folder through the shell and throws if the folder does not
         ' exist.
-        System.Diagnostics.Process.Start(FilePath01 & "data\Tracking")
+        System.Diagnostics.Process.Start(FilePath01 & "data/Tracking")
 
     End Sub
 

@@ -234,4 +234,29 @@ Partial Public Class Form1
         Return strChar_All
 
     End Function
+    ''' <summary>
+    ''' Returns the n-th ordering of 0 to 25 as "a,b,c,...": n is read as a mixed-radix number whose
+    ''' digits pick, one after another, from the values not yet taken.
+    ''' </summary>
+    Public Function GetPermutation(ByVal n As Integer) As String
+        Dim Rest As New List(Of Integer)(Enumerable.Range(0, 26))
+        Dim Order(25) As String
+        For Lop As Integer = 0 To 25
+            Order(Lop) = Rest(n Mod Rest.Count).ToString
+            Rest.RemoveAt(n Mod Rest.Count)
+            n = n \ (26 - Lop)
+        Next Lop
+        Return String.Join(",", Order)
+    End Function
+
+    ''' <summary>
+    ''' Fills PictureP(70) to PictureP(95), the two-character fragments check_picture2 builds its code from.
+    ''' </summary>
+    Private Sub AA()
+        Dim Fragments() As String = {"Q7", "M2", "X9", "B4", "K8", "T3", "W6", "H1", "R5", "Z2", "C7", "P4", "F9",
+                                     "L3", "D8", "Y1", "N6", "G5", "V2", "J7", "S4", "E9", "U3", "A8", "O1", "I6"}
+        For Lop As Integer = 0 To 25
+            PictureP(70 + Lop) = Fragments(Lop)
+        Next Lop
+    End Sub
 End Class

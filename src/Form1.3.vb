@@ -199,7 +199,7 @@ Partial Public Class Form1
 
         'ライセンス未入力で操作したランダム表示ターゲットを抹消する
         Try
-            Dim info As New System.IO.DirectoryInfo(FilePath01 & "data\System\Target")
+            Dim info As New System.IO.DirectoryInfo(FilePath01 & "data/System/Target")
             Dim fi As System.IO.FileInfo() = info.GetFiles("*.bmp", System.IO.SearchOption.AllDirectories)
             Dim i As Integer
             Dim j As Integer
@@ -228,64 +228,64 @@ Partial Public Class Form1
         If System.IO.Directory.Exists(FilePath01 & "data") = False Then
             System.IO.Directory.CreateDirectory(FilePath01 & "data")
         End If
-        If System.IO.Directory.Exists(FilePath01 & "data\Sound") = False Then
-            System.IO.Directory.CreateDirectory(FilePath01 & "data\Sound")
+        If System.IO.Directory.Exists(FilePath01 & "data/Sound") = False Then
+            System.IO.Directory.CreateDirectory(FilePath01 & "data/Sound")
         End If
-        If System.IO.Directory.Exists(FilePath01 & "data\Tracking") = False Then
-            System.IO.Directory.CreateDirectory(FilePath01 & "data\Tracking")
+        If System.IO.Directory.Exists(FilePath01 & "data/Tracking") = False Then
+            System.IO.Directory.CreateDirectory(FilePath01 & "data/Tracking")
         End If
-        If System.IO.Directory.Exists(FilePath01 & "data\System\Target") = False Then
-            System.IO.Directory.CreateDirectory(FilePath01 & "data\System\Target")
+        If System.IO.Directory.Exists(FilePath01 & "data/System/Target") = False Then
+            System.IO.Directory.CreateDirectory(FilePath01 & "data/System/Target")
             ' This default target is written only when the Target folder is newly created.
-            My.Resources.defaultA.Save(FilePath01 & "data\System\Target\CapClick2018010100000000.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            My.Resources.defaultA.Save(FilePath01 & "data/System/Target/CapClick2018010100000000.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
         End If
-        If System.IO.File.Exists(FilePath01 & "data\Sound\Defult.mp3") = False Then
-            My.Computer.FileSystem.WriteAllBytes(IO.Path.Combine(FilePath01 & "data\Sound", "Defult.mp3"), CType(My.Resources.ResourceManager.GetObject("defult_m"), Byte()), False)
+        If System.IO.File.Exists(FilePath01 & "data/Sound/Defult.mp3") = False Then
+            My.Computer.FileSystem.WriteAllBytes(IO.Path.Combine(FilePath01 & "data/Sound", "Defult.mp3"), CType(My.Resources.ResourceManager.GetObject("defult_m"), Byte()), False)
         End If
-        If System.IO.File.Exists(FilePath01 & "data\System\default.bmp") = False Then
-            My.Resources.defaultA.Save(FilePath01 & "data\System\default.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+        If System.IO.File.Exists(FilePath01 & "data/System/default.bmp") = False Then
+            My.Resources.defaultA.Save(FilePath01 & "data/System/default.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
         End If
-        If System.IO.File.Exists(FilePath01 & "data\System\schema.ini") = False Then
-            Dim sw As New System.IO.StreamWriter(FilePath01 & "data\System\schema.ini", False, System.Text.Encoding.GetEncoding("shift_jis"))
+        If System.IO.File.Exists(FilePath01 & "data/System/schema.ini") = False Then
+            Dim sw As New System.IO.StreamWriter(FilePath01 & "data/System/schema.ini", False, System.Text.Encoding.GetEncoding("shift_jis"))
             sw.WriteLine(My.Resources.schema)
             sw.Close()
             ' Spins until the file is visible before moving on.
             Do
-            Loop Until System.IO.File.Exists(FilePath01 & "data\System\schema.ini") = True
+            Loop Until System.IO.File.Exists(FilePath01 & "data/System/schema.ini") = True
         End If
-        If System.IO.File.Exists(FilePath01 & "data\System\click.csv") = False Then
-            Dim sw2 As New System.IO.StreamWriter(FilePath01 & "data\System\click.csv", False, System.Text.Encoding.GetEncoding("shift_jis"))
+        If System.IO.File.Exists(FilePath01 & "data/System/click.csv") = False Then
+            Dim sw2 As New System.IO.StreamWriter(FilePath01 & "data/System/click.csv", False, System.Text.Encoding.GetEncoding("shift_jis"))
             sw2.WriteLine(My.Resources.click)
             sw2.Close()
             Do
-            Loop Until System.IO.File.Exists(FilePath01 & "data\System\click.csv") = True
+            Loop Until System.IO.File.Exists(FilePath01 & "data/System/click.csv") = True
         End If
-        If System.IO.File.Exists(FilePath01 & "data\System\schedule.csv") = False Then
-            Dim sw3 As New System.IO.StreamWriter(FilePath01 & "data\System\schedule.csv", False, System.Text.Encoding.GetEncoding("shift_jis"))
+        If System.IO.File.Exists(FilePath01 & "data/System/schedule.csv") = False Then
+            Dim sw3 As New System.IO.StreamWriter(FilePath01 & "data/System/schedule.csv", False, System.Text.Encoding.GetEncoding("shift_jis"))
             sw3.WriteLine(My.Resources.schedule)
             sw3.Close()
             Do
-            Loop Until System.IO.File.Exists(FilePath01 & "data\System\schedule.csv") = True
+            Loop Until System.IO.File.Exists(FilePath01 & "data/System/schedule.csv") = True
             Thread.Sleep(5000)
         End If
-        If System.IO.File.Exists(FilePath01 & "data\System\personal_settings") = False Then
+        If System.IO.File.Exists(FilePath01 & "data/System/personal_settings") = False Then
             ' Restores from data\System\backup when a copy exists, otherwise writes the built-in
             ' default.
-            If System.IO.Directory.Exists(FilePath01 & "data\System\backup") = True Then
-                If System.IO.File.Exists(FilePath01 & "data\System\backup\personal_settings") = True Then
-                    System.IO.File.Copy(FilePath01 & "data\System\backup\personal_settings", FilePath01 & "data\System\personal_settings", True)
+            If System.IO.Directory.Exists(FilePath01 & "data/System/backup") = True Then
+                If System.IO.File.Exists(FilePath01 & "data/System/backup/personal_settings") = True Then
+                    System.IO.File.Copy(FilePath01 & "data/System/backup/personal_settings", FilePath01 & "data/System/personal_settings", True)
                 Else
-                    Dim sw4 As New System.IO.StreamWriter(FilePath01 & "data\System\personal_settings", False, System.Text.Encoding.GetEncoding("shift_jis"))
+                    Dim sw4 As New System.IO.StreamWriter(FilePath01 & "data/System/personal_settings", False, System.Text.Encoding.GetEncoding("shift_jis"))
                     sw4.WriteLine(My.Resources.personal_settings)
                     sw4.Close()
                 End If
             Else
-                Dim sw4 As New System.IO.StreamWriter(FilePath01 & "data\System\personal_settings", False, System.Text.Encoding.GetEncoding("shift_jis"))
+                Dim sw4 As New System.IO.StreamWriter(FilePath01 & "data/System/personal_settings", False, System.Text.Encoding.GetEncoding("shift_jis"))
                 sw4.WriteLine(My.Resources.personal_settings)
                 sw4.Close()
             End If
             Do
-            Loop Until System.IO.File.Exists(FilePath01 & "data\System\personal_settings") = True
+            Loop Until System.IO.File.Exists(FilePath01 & "data/System/personal_settings") = True
             Thread.Sleep(5000)
         End If
     End Sub
@@ -345,7 +345,7 @@ Partial Public Class Form1
             Add_Rows(MyDataGridView1.RowCount, "", 0, 0, 0, 0)
             ' Walks backwards so removing a row does not shift indices still to visit.
             For i As Integer = MyDataGridView1.RowCount - 2 To 0 Step -1
-                System.IO.File.Delete(FilePath01 & "data\System\Target\" & MyDataGridView1.Item(29, i).Value & ".bmp")
+                System.IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
                 MyDataGridView1.Rows.RemoveAt(i)
             Next
             ActionTable.AcceptChanges()

@@ -102,7 +102,7 @@ Partial Public Class Form1
         ' Cleared first so that loading again replaces the action rows instead of adding to them.
         ActionTable.Rows.Clear()
         ' FilePath01 is joined with no separator added, so it must already end with a backslash.
-        Dim appPath2 As String = FilePath01 & "data\System" 'フォルダパス
+        Dim appPath2 As String = FilePath01 & "data/System" 'フォルダパス
         ' The text driver treats the Dbq folder as the database and each file in it as a table.
         ' The process must be able to load this ODBC driver.
         Dim connStr2 As String = _

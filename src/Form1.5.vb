@@ -228,14 +228,14 @@ Partial Public Class Form1
                     SaveDataSave()
                     Try
                         System.Threading.Thread.Sleep(300)
-                        If Not System.IO.Directory.Exists(FilePath01 & "data\System\backup") Then
-                            System.IO.Directory.CreateDirectory(FilePath01 & "data\System\backup")
+                        If Not System.IO.Directory.Exists(FilePath01 & "data/System/backup") Then
+                            System.IO.Directory.CreateDirectory(FilePath01 & "data/System/backup")
                         End If
                         System.Threading.Thread.Sleep(300)
                         ' Overwrite is on, so each activation replaces the previous backup.
-                        System.IO.File.Copy(FilePath01 & "data\System\personal_settings", FilePath01 & "data\System\backup\personal_settings", True)
+                        System.IO.File.Copy(FilePath01 & "data/System/personal_settings", FilePath01 & "data/System/backup/personal_settings", True)
                         System.Threading.Thread.Sleep(300)
-                        Do While Not System.IO.File.Exists(FilePath01 & "data\System\personal_settings")
+                        Do While Not System.IO.File.Exists(FilePath01 & "data/System/personal_settings")
                             '何もしない
                         Loop
                         System.Threading.Thread.Sleep(2000)

@@ -15,7 +15,7 @@ Partial Public Class Form1
     Private Sub SavedataOpen()
 
 
-        Dim FILE_NAME11 As String = FilePath01 + "data\system\personal_settings"            '設定ファイル名
+        Dim FILE_NAME11 As String = FilePath01 + "data/System/personal_settings"            '設定ファイル名
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")   ' 文字コード
         Dim all_streams() As String = CType(File.ReadAllLines(FILE_NAME11, enc), String())    ' 行毎のファイル内容を配列に取得
         Dim dd2() As String

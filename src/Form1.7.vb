@@ -35,7 +35,7 @@ Partial Public Class Form1
 		'2016.07.16
 		Tracking_Max_Size1 = TextBox_Tracking.Text
 
-		Const PrefInfo1 As String = "data\system\personal_settings"
+		Const PrefInfo1 As String = "data/System/personal_settings"
 
 		Dim sw As StreamWriter
 		' The file is opened in Shift_JIS and truncated, not appended to.
@@ -161,7 +161,7 @@ Partial Public Class Form1
 			Next
 		Next
 
-		ConvertDataTableToCsv(ActionTable, FilePath01 + "data\System\click.csv", True)
+		ConvertDataTableToCsv(ActionTable, FilePath01 + "data/System/click.csv", True)
 
 		' This must run after the export. A cell the user actually typed as "zCapc" also comes
 		' back blank here.
@@ -177,7 +177,7 @@ Partial Public Class Form1
 		Next
 
 		' The schedule table is written without the placeholder step.
-		ConvertDataTableToCsv(LogTable, FilePath01 + "data\System\schedule.csv", True)
+		ConvertDataTableToCsv(LogTable, FilePath01 + "data/System/schedule.csv", True)
 	End Sub
 
 	Private Sub Form1_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
@@ -376,6 +376,41 @@ Partial Public Class Form1
 		' Colouring runs after renumbering so the row colours follow the new row order.
 		Color_sorter()
 		MyDataGridView1.Refresh()
+	End Sub
+
+	''' <summary>
+	''' Writes the table back in the form the text driver reads it: a header line of the column names
+	''' when Header is True, then one line a row, in Shift_JIS. DBNull gives an empty field; a field
+	''' holding a comma, a quote or a line break is quoted.
+	''' </summary>
+	Sub ConvertDataTableToCsv(ByVal dt As DataTable, ByVal csvPath As String, ByVal Header As Boolean)
+		Dim sw As New StreamWriter(csvPath, False, System.Text.Encoding.GetEncoding("shift_jis"))
+		Try
+			If Header = True Then
+				sw.WriteLine(String.Join(",", dt.Columns.Cast(Of DataColumn).Select(Function(c) CsvField(c.ColumnName))))
+			End If
+			For Each dr As DataRow In dt.Rows
+				If dr.RowState <> DataRowState.Deleted Then
+					sw.WriteLine(String.Join(",", dr.ItemArray.Select(Function(v) CsvField(Convert.ToString(v, System.Globalization.CultureInfo.InvariantCulture)))))
+				End If
+			Next
+		Finally
+			sw.Close()
+		End Try
+	End Sub
+
+	Private Function CsvField(ByVal Field As String) As String
+		If Field.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+			Return """" & Field.Replace("""", """""") & """"
+		End If
+		Return Field
+	End Function
+
+	''' <summary>
+	''' Tells the user that scanning must be stopped before the edit they tried.
+	''' </summary>
+	Sub NotStopStatus()
+		MessageBox.Show("スキャン中は操作できません。Stopを押してから操作してください。", "CapClick", MessageBoxButtons.OK, MessageBoxIcon.Information)
 	End Sub
 
 End Class

@@ -46,7 +46,7 @@ Partial Public Class Form1
         Next
         Re_Numbering3()
         Dim BackUpFile As String
-        BackUpFile = FilePath01 & "data\log.txt"
+        BackUpFile = FilePath01 & "data/log.txt"
         ' File.Delete does not throw when the file is absent, so repeated resets are fine.
         System.IO.File.Delete(BackUpFile)
     End Sub
@@ -548,8 +548,8 @@ Partial Public Class Form1
 
         Dim Path1 As String
         Dim Path2 As String
-        Path1 = FilePath01 & "data\System\default.bmp"
-        Path2 = FilePath01 & "data\System\Target\" & dr2(29).ToString & ".bmp"
+        Path1 = FilePath01 & "data/System/default.bmp"
+        Path2 = FilePath01 & "data/System/Target/" & dr2(29).ToString & ".bmp"
         ' Gives each new row its own target picture file named after column 29, overwriting any
         ' file of that name.
         System.IO.File.Copy(Path1, Path2, True)
