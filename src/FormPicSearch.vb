@@ -1,6 +1,8 @@
+''' <summary>
+''' Asked by SerchPicturesToolStripMenuItem once the record's picture is found: each button's
+''' DialogResult says how far the shift goes. Yes all records, No this record, OK this record's
+''' group (the head row and its Sub/Act rows), Cancel nothing.
+''' </summary>
 Public Class FormPicSearch
-    Inherits System.Windows.Forms.Form
-    Protected Overrides Sub OnLoad(e As EventArgs)
-        Throw New NotImplementedException("FormPicSearch: issue 4 (Position fix)")
-    End Sub
+
 End Class
