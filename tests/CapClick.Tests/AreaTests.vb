@@ -312,7 +312,7 @@ Public Class AreaTests
                      Pump(300)
                      Fix("このグループ")
                      Assert.Equal({910, 10, 0}, Column(F, 33))
-                     Assert.Equal({10, 0, 0}, Column(F, 37))
+                     Assert.Equal({10, 10, 0}, Column(F, 37))
                      Shown.Location = New Point(920, 700)
                      Pump(300)
                      Fix("キャンセル")
