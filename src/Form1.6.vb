@@ -119,6 +119,10 @@ Partial Public Class Form1
                         D_Track_AreaW1 = dd2(1)
                     Case "D_Track_AreaH"
                         D_Track_AreaH1 = dd2(1)
+                    Case "D_Quality"
+                        D_Quality1 = dd2(1)
+                    Case "D_Color"
+                        D_Color1 = dd2(1)
                     Case "ShowHIde_High"
                         ShowHIde_High1 = Boolean.Parse(dd2(1))
                     Case "ShowHIde_Hit"
