@@ -38,13 +38,14 @@ Partial Public Class Form1
         ' follow it, up to the next head or the end of the grid.
         If MyDataGridView1.Item(7, SelectIndex).Value = "" Then
             If SelectIndex + 1 = MyDataGridView1.RowCount Then
-                ' The image name is read from column 29 before RemoveAt, because that row's values
-                ' are gone afterwards. The same order is used at every delete below.
+                ' The image name is read from column 29 before the delete, because that row's values
+                ' are gone afterwards. The same order is used at every delete below. The bound
+                ' record is deleted, as Rows.RemoveAt leaves it in ActionTable under Mono.
                 IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
-                MyDataGridView1.Rows.RemoveAt(SelectIndex)
+                MyDataGridView1.Rows(SelectIndex).DataBoundItem.Delete()
             ElseIf MyDataGridView1.Item(7, SelectIndex + 1).Value = "" Then
                 IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
-                MyDataGridView1.Rows.RemoveAt(SelectIndex)
+                MyDataGridView1.Rows(SelectIndex).DataBoundItem.Delete()
             Else
                 ' Scans forward for the next head row. If none is found before the end, i stops at
                 ' RowCount, so the backward pass starts from the last row.
@@ -69,18 +70,18 @@ Partial Public Class Form1
                 For i = i - 1 To 0 Step -1
                     If MyDataGridView1.Item(7, i).Value <> "" Then
                         IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
-                        MyDataGridView1.Rows.RemoveAt(i)
+                        MyDataGridView1.Rows(i).DataBoundItem.Delete()
                     Else
                         Exit For
                     End If
                 Next
                 ' i is now the selected head row, deleted last after the rows that follow it.
                 IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
-                MyDataGridView1.Rows.RemoveAt(i)
+                MyDataGridView1.Rows(i).DataBoundItem.Delete()
             End If
         Else
             IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, SelectIndex).Value & ".bmp")
-            MyDataGridView1.Rows.RemoveAt(SelectIndex)
+            MyDataGridView1.Rows(SelectIndex).DataBoundItem.Delete()
         End If
 
         ' Every path that deletes rows ends here: commit the table, renumber, then save.
@@ -112,7 +113,7 @@ Partial Public Class Form1
         ' while rows are removed.
         For i = MyDataGridView1.RowCount - 2 To 0 Step -1
             IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
-            MyDataGridView1.Rows.RemoveAt(i)
+            MyDataGridView1.Rows(i).DataBoundItem.Delete()
         Next
 
         ActionTable.AcceptChanges()
@@ -237,7 +238,9 @@ Partial Public Class Form1
         '列、行インデックスが0以上なら（要するに右クリック時）
         If 0 <= e.RowIndex AndAlso 0 <= e.ColumnIndex Then
             '右クリックされたセルを選択
-            MyDataGridView1(e.ColumnIndex, e.RowIndex).Selected = True
+            ' Made current, as selecting does not move the current row under Mono, and the menu
+            ' acts on the current row.
+            MyDataGridView1.CurrentCell = MyDataGridView1(e.ColumnIndex, e.RowIndex)
 
 
             ' Hidden for every row before the per-type settings are applied.

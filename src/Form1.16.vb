@@ -207,6 +207,17 @@ Partial Public Class Form1
 #End Region
 
     ''' <summary>
+    ''' Mono's DataGridView never raises CellContextMenuStripNeeded, so the record menu raises it as it
+    ''' opens, for the cell under the mouse: that row is made current and the menu shows the items of
+    ''' its row type.
+    ''' </summary>
+    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+        Dim Mouse As Point = MyDataGridView1.PointToClient(Cursor.Position)
+        Dim Hit As DataGridView.HitTestInfo = MyDataGridView1.HitTest(Mouse.X, Mouse.Y)
+        MyDataGridView1_CellContextMenuStripNeeded(MyDataGridView1, New DataGridViewCellContextMenuStripNeededEventArgs(Hit.ColumnIndex, Hit.RowIndex))
+    End Sub
+
+    ''' <summary>
     ''' このレコードを既定のレコードに設定: the reverse of Add_Rows' record case. Each column that
     ''' Add_Rows fills from a D_ default is read back from the current row into that default, and
     ''' the defaults are saved at once.

@@ -346,7 +346,7 @@ Partial Public Class Form1
             ' Walks backwards so removing a row does not shift indices still to visit.
             For i As Integer = MyDataGridView1.RowCount - 2 To 0 Step -1
                 System.IO.File.Delete(FilePath01 & "data/System/Target/" & MyDataGridView1.Item(29, i).Value & ".bmp")
-                MyDataGridView1.Rows.RemoveAt(i)
+                MyDataGridView1.Rows(i).DataBoundItem.Delete()
             Next
             ActionTable.AcceptChanges()
             Re_Numbering3()

@@ -149,7 +149,7 @@ Partial Public Class Form1
                     For z = 0 To MyDataGridView1.RowCount - 1
                         If ((MyDataGridView1.Item(7, z).Value = "") And (MyDataGridView1.Item(6, z).Value = "")) Then
 
-                            MyDataGridView1(6, z).Selected = True
+                            MyDataGridView1.CurrentCell = MyDataGridView1(6, z)
                             Exit Sub
                         End If
                     Next
@@ -182,7 +182,7 @@ Partial Public Class Form1
 
                     MyDataGridView1(ColumNo, RowNo).Value = "H"
                     Re_Numbering3()
-                    MyDataGridView1(6, pos1).Selected = True
+                    MyDataGridView1.CurrentCell = MyDataGridView1(6, pos1)
                 End If
 
             Case 8 'Screen Fnc_vol Column
@@ -474,7 +474,9 @@ Partial Public Class Form1
 
                             Re_Numbering3()
 
-                            MyDataGridView1(ColumnNo, pos1).Selected = True
+                            ' The moved row is made current, not only selected: Mono's Selected leaves the
+                            ' current cell behind, and the next ▲ or ▼ acts on the current row.
+                            MyDataGridView1.CurrentCell = MyDataGridView1(ColumnNo, pos1)
                         End If
 
 
@@ -487,7 +489,7 @@ Partial Public Class Form1
                             MyDataGridView1(48, RowNo).Value = MyDataGridView1.Item(48, RowNo).Value - 1.5
                             Re_Numbering3()
 
-                            MyDataGridView1(ColumnNo, RowNo - 1).Selected = True
+                            MyDataGridView1.CurrentCell = MyDataGridView1(ColumnNo, RowNo - 1)
 
                         End If
 
@@ -497,7 +499,7 @@ Partial Public Class Form1
                             MyDataGridView1(48, RowNo).Value = MyDataGridView1.Item(48, RowNo).Value - 1.5
                             Re_Numbering3()
 
-                            MyDataGridView1(ColumnNo, RowNo - 1).Selected = True
+                            MyDataGridView1.CurrentCell = MyDataGridView1(ColumnNo, RowNo - 1)
 
                         End If
 
@@ -622,7 +624,7 @@ Partial Public Class Form1
                                 ' Example: this group is at row 2 and the next group spans rows 5
                                 ' to 7 (pos1 5, pos2 7). That group now takes three rows starting
                                 ' at 2, so this group row lands at 2 + 1 + (7 - 5) = 5.
-                                MyDataGridView1(ColumnNo, RowNo + 1 + (pos2 - pos1)).Selected = True
+                                MyDataGridView1.CurrentCell = MyDataGridView1(ColumnNo, RowNo + 1 + (pos2 - pos1))
 
                             End If
                         End If
@@ -637,7 +639,7 @@ Partial Public Class Form1
                         MyDataGridView1(48, RowNo).Value = MyDataGridView1.Item(48, RowNo).Value + 1.5
                         Re_Numbering3()
                         'select next one
-                        MyDataGridView1(ColumnNo, RowNo + 1).Selected = True
+                        MyDataGridView1.CurrentCell = MyDataGridView1(ColumnNo, RowNo + 1)
 
                     End If
 
@@ -648,7 +650,7 @@ Partial Public Class Form1
                         MyDataGridView1(48, RowNo).Value = MyDataGridView1.Item(48, RowNo).Value + 1.5
                         Re_Numbering3()
                         'select next one
-                        MyDataGridView1(ColumnNo, RowNo + 1).Selected = True
+                        MyDataGridView1.CurrentCell = MyDataGridView1(ColumnNo, RowNo + 1)
 
 
                     End If
