@@ -159,6 +159,9 @@ Partial Public Class Form1
         Next
 
         Me.Width = Width1
+        ' Mono does not lay out the panel's anchored controls again when docking resizes the
+        ' panel, so those anchored right would stay past its edge.
+        Panel1.PerformLayout()
 
     End Sub
 
