@@ -334,7 +334,8 @@ Partial Public Class Form1
         ' The new-row placeholder is not checked. Only cells the user actually edited are checked.
         If e.RowIndex = MyDataGridView1.NewRowIndex Then Exit Sub
 
-        If MyDataGridView1.IsCurrentCellDirty Then
+        ' Mono never marks the current cell dirty, so an edit is told by the cell being in edit mode.
+        If MyDataGridView1.IsCurrentCellInEditMode Then
 
             Select Case e.ColumnIndex
                 Case 10
@@ -376,9 +377,10 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Normalises the stored value after validation. A value that fails conversion is treated as 0,
-    ''' so it falls into each column's empty or default branch.
+    ''' so it falls into each column's empty or default branch. It runs again at CellEndEdit, because
+    ''' Mono raises CellValidated before the edited value is stored.
     ''' </summary>
-    Private Sub MyDataGridView1_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles MyDataGridView1.CellValidated
+    Private Sub MyDataGridView1_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles MyDataGridView1.CellValidated, MyDataGridView1.CellEndEdit
         Dim DT As Double
         Dim IT As Integer
         Select Case e.ColumnIndex
