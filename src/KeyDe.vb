@@ -5,7 +5,9 @@ Public Class KeyDe
     ''' nothing is pending on close.
     ''' </summary>
     Private Sub KeyDe_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus
-        Me.Close()
+        ' Under Mono the close sends LostFocus again while the form is being disposed; closing
+        ' again from there would recurse without end.
+        If Not Me.Disposing Then Me.Close()
 
     End Sub
 
