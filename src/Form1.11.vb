@@ -70,7 +70,7 @@ Partial Public Class Form1
                                     "Couter Resetボタンでカウンターをリセットしてください。")
                     ' The limit column is made visible so the cell selected below can be seen.
                     If MyDataGridView1.Columns(17).Visible = False Then
-                        PictureBox8a.Image = My.Resources.SwitchON
+                        PictureBox12a.Image = My.Resources.SwitchON
                         MyDataGridView1.Columns(17).Visible = True
                     End If
                     MyDataGridView1(17, Row0).Selected = True
@@ -383,7 +383,7 @@ Partial Public Class Form1
                         PictureBox12a.Image.Dispose()
                         PictureBox12a.Image = My.Resources.SwitchON
                         MyDataGridView1.Columns(17).Visible = True
-                        ShowHIde_LimitType1 = True
+                        ShowHIde_LimitCount1 = True
                         MyDataGridView1(17, Row0).Selected = True
                         Return False
                     End If
@@ -395,7 +395,7 @@ Partial Public Class Form1
             PictureBox12a.Image.Dispose()
             PictureBox12a.Image = My.Resources.SwitchON
             MyDataGridView1.Columns(17).Visible = True
-            ShowHIde_LimitType1 = True
+            ShowHIde_LimitCount1 = True
             ' Row0 is declared outside the loops so the catch can still select the row whose value
             ' failed to parse.
             MyDataGridView1(17, Row0).Selected = True
