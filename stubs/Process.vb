@@ -2,7 +2,8 @@
 ' program is named after the runtime ("mono-sgen"), so Form1_Load's double-start check
 ' (Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) never saw a second CapClick.
 ' It is compiled into CapClick (namespace CapClick), so that unchanged line reaches it first; a
-' process counts when its name, or the assembly its command line runs, has the name asked for.
+' process counts when its name, or the assembly a Mono runtime runs in it, has the name asked for
+' (a shell that only passes the exe on, such as xvfb-run, does not count).
 Public NotInheritable Class Process
 
     Public Shared Function GetCurrentProcess() As System.Diagnostics.Process
@@ -11,7 +12,8 @@ Public NotInheritable Class Process
 
     Public Shared Function GetProcessesByName(ByVal ProcessName As String) As System.Diagnostics.Process()
         Return System.Diagnostics.Process.GetProcesses.Where(
-            Function(P) P.ProcessName = ProcessName OrElse AssemblyName(P.Id) = ProcessName).ToArray
+            Function(P) P.ProcessName = ProcessName OrElse
+                (P.ProcessName.StartsWith("mono") AndAlso AssemblyName(P.Id) = ProcessName)).ToArray
     End Function
 
     ''' <summary>The name, without extension, of the first .exe on the process's command line.</summary>

@@ -61,9 +61,12 @@ Public Class StartTests
                      Assert.Equal(5, CInt(F.MyDataGridView2.Item(3, 0).Value))
                      Assert.Equal("Start", F.MyDataGridView2.Item(4, 0).Value)
                      Assert.Equal("07:05", F.Label15.Text)
+                     Assert.Equal(1, F.MyDataGridView1.RowCount)
                  Finally
                      CloseApp(F)
                  End Try
+                 ' The free edition starts each run with one fresh record, and that is what is saved.
+                 Assert.Equal(2, File.ReadAllLines(DataPath("System/click.csv")).Length)
              End Sub)
     End Sub
 End Class
