@@ -136,7 +136,8 @@ Partial Public Class Form1
             Exit Sub
         End If
         ' Removes whichever row is current, not necessarily the one under the mouse.
-        MyDataGridView2.Rows.RemoveAt(MyDataGridView2.CurrentRow.Index)
+        ' The bound record is deleted, as Rows.RemoveAt leaves it in LogTable under Mono.
+        MyDataGridView2.CurrentRow.DataBoundItem.Delete()
         LogTable.AcceptChanges()
         For ZZ As Integer = 0 To MyDataGridView2.RowCount - 1
             If MyDataGridView2.Item(0, ZZ).Value = "●" Then

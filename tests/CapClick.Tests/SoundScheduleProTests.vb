@@ -149,6 +149,27 @@ Public Class SoundScheduleProTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ADeletedScheduleStaysDeletedAfterARestart()
+        OnUi(Sub()
+            ResetData()
+            Dim F As CapClick.Form1 = StartApp()
+            AddSchedule(F, New DateTime(2000, 1, 1, 8, 0, 0))
+            AddSchedule(F, New DateTime(2000, 1, 1, 9, 0, 0))
+            F.MyDataGridView2.CurrentCell = F.MyDataGridView2.Item(1, 0)
+            F.削除ToolStripMenuItem.PerformClick()
+            Assert.Equal(1, F.MyDataGridView2.RowCount)
+            CloseApp(F)
+            F = StartApp()
+            Try
+                Assert.Equal(1, F.MyDataGridView2.RowCount)
+                Assert.Equal(9, CInt(F.MyDataGridView2.Item(1, 0).Value))
+            Finally
+                CloseApp(F)
+            End Try
+        End Sub)
+    End Sub
+
     Private Sub AddSchedule(ByVal F As CapClick.Form1, ByVal At As DateTime)
         F.TextBox1.Text = At.Hour.ToString
         F.TextBox2.Text = At.Minute.ToString
