@@ -184,15 +184,9 @@ Public Class SoundScheduleProTests
         GetType(CapClick.Form1).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(F, Value)
     End Sub
 
-    ''' <summary>
-    ''' Timer3 ticks. Until issue 5 replaces the Scan_Start/Scan_Stop placeholders, the Start
-    ''' label's path ends in their NotImplementedException.
-    ''' </summary>
+    ''' <summary>Timer3 ticks.</summary>
     Private Sub Tick(ByVal F As CapClick.Form1)
-        Try
-            GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.Timer3, New Object() {EventArgs.Empty})
-        Catch ex As TargetInvocationException When TypeOf ex.InnerException Is NotImplementedException
-        End Try
+        GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.Timer3, New Object() {EventArgs.Empty})
     End Sub
 
     ''' <summary>
