@@ -208,9 +208,9 @@ Partial Public Class Form1
                 MyDataGridView1.Columns(23).Visible = False
                 ShowHIde_Color1 = False
             Else
+                PictureBox20a.Image = My.Resources.SwitchON
                 ' The notice appears every time Color is switched on, before column 23 is shown.
                 MessageBox.Show("Colorを使用する前にはマニュアルの「色味が少し違ってもクリックしたい」をお読みください。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                PictureBox20a.Image = My.Resources.SwitchON
                 MyDataGridView1.Columns(23).Visible = True
                 ShowHIde_Color1 = True
             End If

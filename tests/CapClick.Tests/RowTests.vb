@@ -293,13 +293,17 @@ Public Class RowTests
         OnUi(Sub()
                  ResetData()
                  Dim F As CapClick.Form1 = StartApp()
-                 Dim Switches As Func(Of CapClick.Form1, PictureBox()) = Function(A) {A.PictureBox1a, A.PictureBox2a, A.PictureBox3a, A.PictureBox4a, A.PictureBox5a, A.PictureBox6a, A.PictureBox7a, A.PictureBox8a, A.PictureBox9a, A.PictureBox10a}
-                 Dim Columns As Integer() = {8, 3, 13, 15, 25, 24, 10, 16, 6, 27}
+                 Dim Switches As Func(Of CapClick.Form1, PictureBox()) = Function(A) {A.PictureBox1a, A.PictureBox2a, A.PictureBox3a, A.PictureBox4a, A.PictureBox5a, A.PictureBox6a, A.PictureBox7a, A.PictureBox8a, A.PictureBox9a, A.PictureBox10a, A.PictureBox20a}
+                 Dim Columns As Integer() = {8, 3, 13, 15, 25, 24, 10, 16, 6, 27, 23}
                  Dim IsOn As Func(Of PictureBox, Boolean) = Function(P) DirectCast(P.Image, Bitmap).GetPixel(17, 10) = CapClick.My.Resources.SwitchON.GetPixel(17, 10)
                  Dim Shown As Boolean() = Columns.Select(Function(C) Not F.MyDataGridView1.Columns(C).Visible).ToArray
+                 ' Color's notice is answered while the switch is drawn behind it.
+                 Dim Notice As Windows.Forms.Timer = Answering()
                  For Each P As PictureBox In Switches(F)
                      Raise(P, "OnMouseUp", LeftUp())
                  Next
+                 Notice.Stop()
+                 Assert.Single(Said)
                  Raise(F.PictureBoxH, "OnMouseUp", LeftUp())
                  F.RadioButton2.Checked = True
                  Assert.Equal(Shown, Columns.Select(Function(C) F.MyDataGridView1.Columns(C).Visible))
