@@ -6,8 +6,9 @@ Public Class KeyDe
     ''' </summary>
     Private Sub KeyDe_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus
         ' Under Mono the close sends LostFocus again while the form is being disposed; closing
-        ' again from there would recurse without end.
-        If Not Me.Disposing Then Me.Close()
+        ' again from there would recurse without end. With a window manager, Mono also hands the
+        ' main window's loss of focus on to this popup as it opens, while the focus is still in it.
+        If Not Me.Disposing AndAlso Not Me.ContainsFocus Then Me.Close()
 
     End Sub
 

@@ -269,6 +269,9 @@ Public Class RowTests
                      Dim K As CapClick.KeyDe = CapClick.My.MyProject.Forms.KeyDe
                      Assert.True(K.Visible)
                      Assert.Equal(New Point(Cursor.Position.X - 10, Cursor.Position.Y - 10), K.Location)
+                     ' A loss of focus passed on while the focus is still in it leaves it open.
+                     Raise(K, "OnLostFocus", EventArgs.Empty)
+                     Assert.False(K.IsDisposed)
                      Raise(K.Label_Ctrl, "OnClick", EventArgs.Empty)
                      Raise(K.Label_Shift, "OnClick", EventArgs.Empty)
                      Assert.Equal({"C/S +", "17/16", ""}, {G(9, 0).Value, G(47, 0).Value, G(13, 0).Value})
