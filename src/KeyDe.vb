@@ -40,30 +40,34 @@ Public Class KeyDe
             End If
 
             ' W, C, A and S are the letters SubText writes into Label_hide for Win, Ctrl, Alt and
-            ' Shift.
-            If Form1.MyDataGridView1.CurrentCell.Value.ToString.Contains("W") Then
+            ' Shift. Only the modifier part is searched, so a key such as A lights nothing.
+            If parts(0).Contains("W") Then
                 Label_Win.BackColor = Color.DimGray
                 Label_Win.ForeColor = Color.WhiteSmoke
             End If
 
-            If Form1.MyDataGridView1.CurrentCell.Value.ToString.Contains("C") Then
+            If parts(0).Contains("C") Then
                 Label_Ctrl.BackColor = Color.DimGray
                 Label_Ctrl.ForeColor = Color.WhiteSmoke
             End If
 
-            If Form1.MyDataGridView1.CurrentCell.Value.ToString.Contains("A") Then
+            If parts(0).Contains("A") Then
                 Label_Alt.BackColor = Color.DimGray
                 Label_Alt.ForeColor = Color.WhiteSmoke
             End If
 
-            If Form1.MyDataGridView1.CurrentCell.Value.ToString.Contains("S") Then
+            If parts(0).Contains("S") Then
                 Label_Shift.BackColor = Color.DimGray
                 Label_Shift.ForeColor = Color.WhiteSmoke
             End If
 
             ' SubText rebuilds the prefix from the highlighted modifiers and writes the row back,
-            ' so opening the popup on a combo rewrites its cell and clears column 13.
+            ' so opening the popup on a combo rewrites its cell and clears column 13. It also clears
+            ' Label1, the key code, so that code is kept from the end of column 47 and written back.
+            Dim KeyCode As String = Mid(Form1.MyDataGridView1.Item(47, Form1.MyDataGridView1.CurrentRow.Index).Value, InStrRev(Form1.MyDataGridView1.Item(47, Form1.MyDataGridView1.CurrentRow.Index).Value, "/") + 1)
             SubText()
+            Label1.Text = KeyCode
+            Go_Datagridview_text()
         Else
             Label_Key.Text = Form1.MyDataGridView1.CurrentCell.Value
 

@@ -285,6 +285,13 @@ Public Class RowTests
                      G.Focus()
                      Pump(300)
                      Assert.True(K.IsDisposed)
+                     ' Opened on Ctrl with the key A, it lights Ctrl alone and keeps the key and its code.
+                     G(9, 0).Value = "C + A"
+                     G(47, 0).Value = "17/65"
+                     DoubleClick(F, 9, 0)
+                     K = CapClick.My.MyProject.Forms.KeyDe
+                     Assert.Equal({Color.DimGray, Color.WhiteSmoke}, {K.Label_Ctrl.BackColor, K.Label_Alt.BackColor})
+                     Assert.Equal({"C + A", "17/65"}, {G(9, 0).Value, G(47, 0).Value})
                  Finally
                      CloseApp(F)
                  End Try
