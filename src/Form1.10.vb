@@ -563,7 +563,7 @@ Partial Public Class Form1
         ref_b = ((ref_l_temp + 16.0) / 116.0 - (refZ / whiteZ) ^ (1.0 / 3.0)) * 200.0
         ref_b_r = ((ref_l_temp + 16.0) / 116.0 - 16.0 / 116.0 - refZ * 841.0 / (108.0 * whiteZ)) * 200.0
         Dim ref_b_temp As Double
-        If (ref_l_temp + 16.0) / 116.0 - 0.03 > 6.0 / 29.0 Then
+        If (ref_l_temp + 16.0) / 116.0 - ref_b / 200.0 > 6.0 / 29.0 Then
             ref_b_temp = ref_b
         ElseIf (ref_l_temp + 16.0) / 116.0 - ref_b_r / 200.0 <= 6.0 / 29.0 Then
             ref_b_temp = ref_b_r
@@ -590,7 +590,7 @@ Partial Public Class Form1
         comp_b = ((comp_l_temp + 16.0) / 116.0 - (compZ / whiteZ) ^ (1.0 / 3.0)) * 200.0
         comp_b_r = ((comp_l_temp + 16.0) / 116.0 - 16.0 / 116.0 - compZ * 841.0 / (108.0 * whiteZ)) * 200.0
         Dim comp_b_temp As Double
-        If (comp_l_temp + 16.0) / 116.0 - 0.03 > 6.0 / 29.0 Then
+        If (comp_l_temp + 16.0) / 116.0 - comp_b / 200.0 > 6.0 / 29.0 Then
             comp_b_temp = comp_b
         ElseIf (comp_l_temp + 16.0) / 116.0 - comp_b_r / 200.0 <= 6.0 / 29.0 Then
             comp_b_temp = comp_b_r

@@ -62,7 +62,7 @@ Partial Public Class Form1
 
         '入力されているL-Stop数値が超えていればスキャン開始しない。カウンターリセットさせる
         For Row0 As Integer = 0 To MyDataGridView1.RowCount() - 1 Step 1
-            If MyDataGridView1(16, Row0).Value = "L" Then
+            If MyDataGridView1(16, Row0).Value = "L" And MyDataGridView1(17, Row0).Value <> "" Then
                 ' Scanning is refused once the value in column 3 has reached the L-Stop limit in
                 ' column 17, e.g. limit 10 with 10 in column 3 blocks the start and 9 allows it.
                 If Double.Parse(MyDataGridView1(17, Row0).Value) <= Double.Parse(MyDataGridView1(3, Row0).Value) Then
@@ -479,7 +479,7 @@ Partial Public Class Form1
                 Else
                     I = Integer.Parse(StrConv(MyDataGridView1(23, Row0).Value, VbStrConv.Narrow))
                     MyDataGridView1(23, Row0).Value = I
-                    If I < 0 Or I > 256 Then
+                    If I < 0 Or I > 255 Then
                         MessageBox.Show("Colorは、0～255の数を入れてください" + vbCrLf _
                         + "選択されている箇所を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         PictureBox20a.Image.Dispose()

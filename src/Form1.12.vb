@@ -188,8 +188,8 @@ Partial Public Class Form1
         Dim myBitmapData2 As BitmapData = BMPd2.LockBits(New Rectangle(0, 0, DW, DH), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb)
         Dim Pixcel2(DW * DH * 4 - 1) As Byte
         System.Runtime.InteropServices.Marshal.Copy(myBitmapData2.Scan0, Pixcel2, 0, Pixcel2.Length)
-        ' Bytes are in blue, green, red, alpha order. Only the first three are compared, so alpha
-        ' never matters.
+        ' Bytes are in blue, green, red, alpha order, and Color_diffrence takes red first. Only the
+        ' first three are compared, so alpha never matters.
         For dht = 0 To Pixcel2.Length - 1 Step 4
             If Pixcel1(dht) <> Pixcel2(dht) Then
                 PixcelCheck = False
@@ -203,7 +203,7 @@ Partial Public Class Form1
             ' An exact mismatch still passes when its colour difference is at most ClickAccu. This
             ' agrees with the search, which rejects only differences above the tolerance.
             If PixcelCheck = False And ClickAccu <> 0 Then
-                If Color_diffrence(Pixcel1(dht + 0), Pixcel1(dht + 1), Pixcel1(dht + 2), Pixcel2(dht + 0), Pixcel2(dht + 1), Pixcel2(dht + 2)) <= ClickAccu Then
+                If Color_diffrence(Pixcel1(dht + 2), Pixcel1(dht + 1), Pixcel1(dht + 0), Pixcel2(dht + 2), Pixcel2(dht + 1), Pixcel2(dht + 0)) <= ClickAccu Then
                     PixcelCheck = True
                 End If
             End If
@@ -353,14 +353,15 @@ Partial Public Class Form1
         ' and down.
         Dim GetEnd As Integer = (((Y1 + H1 - HH1) * WW0) + (X1 + W1 - WW1)) * 4
         ' HReset is the byte column past which the reference would overrun the right edge of the
-        ' search area. OneLineSkip carries z from there to the next row. With X1 = 0, W1 = WW0 =
-        ' 1920 and WW1 = 100, HReset is 7280 and OneLineSkip 400, so byte column 7284 jumps to
-        ' byte 4 of the next row.
+        ' search area. OneLineSkip, less how far z has gone past HReset, carries z to the area's
+        ' first column on the next row, also after a match's skip. With X1 = 0, W1 = WW0 = 1920
+        ' and WW1 = 100, HReset is 7280 and OneLineSkip 400, so byte column 7284 jumps to byte 0
+        ' of the next row.
         Dim HReset As Integer = ((X1 + W1 - WW1) * 4)
         Dim OneLineSkip As Integer = ((WW0 - W1) + WW1) * 4
         For z = GetStart To GetEnd Step 4 'インスタンスを回す
             If ((z Mod (WW0 * 4)) > HReset) Then
-                z += OneLineSkip 'ヨコに検索範囲外まで行っていたらスキップ
+                z += OneLineSkip - ((z Mod (WW0 * 4)) - HReset) 'ヨコに検索範囲外まで行っていたらスキップ
             End If
             ' In exact mode only, the blue byte of the reference's first pixel is checked first as
             ' a cheap pre-test. With any tolerance that byte may differ, so the pre-test is
@@ -396,7 +397,7 @@ Partial Public Class Form1
                         PixcelCheck = False
                     End If
                 Else
-                    If Color_diffrence(ScreenShot_bytes(i2), ScreenShot_bytes(i2 + 1), ScreenShot_bytes(i2 + 2), StockTarget_bytes(a4), StockTarget_bytes(a4 + 1), StockTarget_bytes(a4 + 2)) > ColorRate1 Then
+                    If Color_diffrence(ScreenShot_bytes(i2 + 2), ScreenShot_bytes(i2 + 1), ScreenShot_bytes(i2), StockTarget_bytes(a4 + 2), StockTarget_bytes(a4 + 1), StockTarget_bytes(a4)) > ColorRate1 Then
                         PixcelCheck = False
                     End If
                 End If

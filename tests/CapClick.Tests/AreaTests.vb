@@ -257,6 +257,21 @@ Public Class AreaTests
                      Pump(200)
                      Key(F, 0, Keys.Q)
                      Assert.Equal(50.0, CDbl(F.MyDataGridView1(27, 0).Value))
+                     ' Dark blue (0, 0, 100) lies 67 from black in CIE L*a*b*, over a colour tolerance of 60.
+                     Dim Dark As New Bitmap(40, 30)
+                     Using G As Graphics = Graphics.FromImage(Dark)
+                         G.Clear(Color.Black)
+                     End Using
+                     Dark.Save(TargetPath(F, 0), Imaging.ImageFormat.Bmp)
+                     Using G As Graphics = Graphics.FromImage(Dark)
+                         G.Clear(Color.FromArgb(0, 0, 100))
+                     End Using
+                     Shown.BackgroundImage = Dark
+                     Shown.Refresh()
+                     Pump(200)
+                     F.MyDataGridView1(23, 0).Value = "60"
+                     Key(F, 0, Keys.Q)
+                     Assert.Equal(0.0, CDbl(F.MyDataGridView1(27, 0).Value))
                  Finally
                      Shown.Close()
                      CloseApp(F)

@@ -209,6 +209,15 @@ Public Class ScanTests
                      StartStop(F)
                      Pass(F)
                      Assert.Equal("Left " & (TX + 150) & "," & (TY + 80), T.Got(1))
+                     ' A search area whose left edge is the picture's, from a row above it, finds it too.
+                     StartStop(F)
+                     F.MyDataGridView1.Item(21, 0).Value = ""
+                     For c As Integer = 39 To 42
+                         F.MyDataGridView1.Item(c, 0).Value = {100, 60, TX + 20, TY + 10}(c - 39)
+                     Next
+                     StartStop(F)
+                     Pass(F)
+                     Assert.Equal("Left " & (TX + 180) & "," & (TY + 70), T.Got(2))
                  Finally
                      Finish(F, T)
                  End Try
@@ -280,6 +289,10 @@ Public Class ScanTests
                      Assert.Equal("Start", F.Label_Start.Text)
                      Assert.False(F.Timer1.Enabled)
                      Assert.Equal(4, T.Got.Count)
+                     ' L with its limit left empty sets no limit, so the scan starts.
+                     F.MyDataGridView1.Item(17, 0).Value = ""
+                     StartStop(F)
+                     Assert.Equal("Stop", F.Label_Start.Text)
                  Finally
                      Finish(F, T)
                  End Try
