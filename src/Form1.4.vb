@@ -351,9 +351,10 @@ Partial Public Class Form1
         For d = 0 To MyDataGridView1.RowCount - 1
             For X = 0 To 29
                 If X <> 100 Then
-                    If MyDataGridView1.Item(X, d).Value = "zCapc" Then
-                        ' Cells holding the literal "zCapc" are blanked. The write goes through
-                        ' the binding into ActionTable, not only into the display.
+                    If MyDataGridView1.Item(X, d).Value.ToString = "zCapc" OrElse IsDBNull(MyDataGridView1.Item(X, d).Value) Then
+                        ' Cells holding the literal "zCapc", or left empty in the file, are
+                        ' blanked. The write goes through the binding into ActionTable, not only
+                        ' into the display.
                         MyDataGridView1.Item(X, d).Value = ""
                     End If
                 End If

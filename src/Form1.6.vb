@@ -355,6 +355,17 @@ Partial Public Class Form1
             Scan_AreaW1 = "0"
             Scan_AreaH1 = "0"
             Active_Highlight1 = True
+            ' The boxes show the defaults, as SaveDataSave reads them back from there.
+            TextBox9.Text = Scan_Interval_Min1
+            TextBox10.Text = Scan_Interval_Max1
+            TextBox11.Text = Counter_Min1
+            TextBox12.Text = Counter_Max1
+            TextBox13.Text = S_Stop_Min1
+            TextBox14.Text = S_Stop_Max1
+            TextBox15.Text = AreaClickPixcels1
+            ComboBox1.SelectedIndex = Integer.Parse(DelayTime1)
+            Label34.Text = "0 / " + Counter_Max1
+            TextBox_Tracking.Text = Tracking_Max_Size1
 
             'リストの初期化
             D_Name1 = "Name"

@@ -50,6 +50,10 @@ Public Class StartTests
                  Dim Saved As String() = File.ReadAllLines(DataPath("System/personal_settings"), Text.Encoding.GetEncoding("shift_jis"))
                  Assert.NotEqual("", Saved(0))
                  Assert.Contains("Scan_Interval_Min_____@CapClick@_____3", Saved)
+                 ' A field left empty in the record table loads as an empty cell.
+                 Dim Table As String() = File.ReadAllLines(DataPath("System/click.csv"), Text.Encoding.GetEncoding("shift_jis"))
+                 Table(1) = Table(1).Replace(",zCapc,", ",,")
+                 File.WriteAllLines(DataPath("System/click.csv"), Table, Text.Encoding.GetEncoding("shift_jis"))
 
                  F = StartApp()
                  Try
