@@ -108,8 +108,10 @@ Public Class Checking_form
         Dim br As SolidBrush = New SolidBrush(Color.FromArgb(150, 255, 255, 255))
         ' The white wash at alpha 150 dims the capture so the coloured outlines stand out.
         _Graphics2.FillRectangle(br, 0, 0, SystemInformation.VirtualScreen.Width, SystemInformation.VirtualScreen.Height)
+        br.Dispose()
         Dim p As Pen = New Pen(Color.DarkOrange, 4)
         _Graphics2.DrawRectangle(p, Math.Abs(virtal_screen_X - pic_X_scan_area), Math.Abs(virtal_screen_Y - pic_Y_scan_area), pic_W_scan_area, pic_H_scan_area)
+        p.Dispose()
         ' Labels sit 18 px above each rectangle's top edge.
         Label5.Location = New Point(Math.Abs(virtal_screen_X - pic_X_scan_area), Math.Abs(virtal_screen_Y - pic_Y_scan_area) - 18)
         Label5.Visible = True
@@ -142,12 +144,14 @@ Public Class Checking_form
                 If pic_W_step1_edit <> pic_W_step2_edit And pic_H_step1_edit <> pic_H_step2_edit Then
                     Dim p2 As Pen = New Pen(Color.Red, 4)
                     _Graphics2.DrawRectangle(p2, pic_X_step2_edit, pic_Y_step2_edit, pic_W_step2_edit, pic_H_step2_edit)
+                    p2.Dispose()
                     Label2.Location = New Point(pic_X_step2_edit, pic_Y_step2_edit - 18)
                     Label2.Visible = True
                 End If
 
                 Dim p1 As Pen = New Pen(Color.Blue, 4)
                 _Graphics2.DrawRectangle(p1, pic_X_step1_edit, pic_Y_step1_edit, pic_W_step1_edit, pic_H_step1_edit)
+                p1.Dispose()
                 Label1.Visible = True
                 Label1.Location = New Point(pic_X_step1_edit, pic_Y_step1_edit - 18)
             Case "Sub"
@@ -156,11 +160,13 @@ Public Class Checking_form
                 img.Dispose()
                 Dim p1 As Pen = New Pen(Color.Blue, 4)
                 _Graphics2.DrawRectangle(p1, pic_X_step1_edit, pic_Y_step1_edit, pic_W_step1_edit, pic_H_step1_edit)
+                p1.Dispose()
                 Label1.Visible = True
                 Label1.Location = New Point(pic_X_step1_edit, pic_Y_step1_edit - 18)
             Case "Act"
                 Dim p2 As Pen = New Pen(Color.Red, 4)
                 _Graphics2.DrawRectangle(p2, pic_X_step2_edit, pic_Y_step2_edit, pic_W_step2_edit, pic_H_step2_edit)
+                p2.Dispose()
                 Label2.Visible = True
                 Label2.Location = New Point(pic_X_step2_edit, pic_Y_step2_edit - 18)
         End Select
@@ -168,6 +174,7 @@ Public Class Checking_form
         If Form1.MyDataGridView1.Item(24, Form1.MyDataGridView1.CurrentRow.Index).Value = "P" Or Form1.MyDataGridView1.Item(24, Form1.MyDataGridView1.CurrentRow.Index).Value = "P/T" Then
             Dim p3 As Pen = New Pen(Color.Green, 4)
             _Graphics2.DrawRectangle(p3, pic_X_Tracking, pic_Y_Tracking, pic_W_Tracking, pic_H_Tracking)
+            p3.Dispose()
             Label4.Location = New Point(pic_X_Tracking, pic_Y_Tracking - 18)
             Label4.Visible = True
         End If
@@ -175,6 +182,7 @@ Public Class Checking_form
         If Form1.MyDataGridView1.Item(19, Form1.MyDataGridView1.CurrentRow.Index).Value = "Yes" Then
             Dim p4 As Pen = New Pen(Color.Pink, 4)
             _Graphics2.DrawRectangle(p4, pic_X_Monitoring_area, pic_Y_Monitoring_area, pic_W_Monitoring_area, pic_H_Monitoring_area)
+            p4.Dispose()
             Label3.Location = New Point(pic_X_Monitoring_area, pic_Y_Monitoring_area - 18)
             Label3.Visible = True
         End If

@@ -420,9 +420,10 @@ Partial Public Class Form1
         For i As Integer = 0 To MyDataGridView1.ColumnCount - 1
             newTable(i) = MyDataGridView1(i, Original_Rowindex).Value
         Next
-        oldTable.Rows.InsertAt(newTable, 8)
+        oldTable.Rows.InsertAt(newTable, New_Rowindex)
         MyDataGridView1.Refresh()
-        MyDataGridView1.Rows.RemoveAt(Original_Rowindex)
+        ' A copy inserted at or above the original pushes the original down by one.
+        MyDataGridView1.Rows.RemoveAt(If(New_Rowindex <= Original_Rowindex, Original_Rowindex + 1, Original_Rowindex))
     End Sub
 
     Private Sub Label_Test_Click(sender As Object, e As EventArgs) Handles Label_Test.Click

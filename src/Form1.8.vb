@@ -401,7 +401,8 @@ Partial Public Class Form1
             NotStopStatus()
             Exit Sub
         Else
-
+            ' With no current cell, as in an empty grid, there is nothing to move.
+            If MyDataGridView1.CurrentCell Is Nothing Then Exit Sub
 
             ColumnNo = MyDataGridView1.CurrentCell.ColumnIndex
             RowNo = MyDataGridView1.CurrentCell.RowIndex
@@ -527,6 +528,7 @@ Partial Public Class Form1
             NotStopStatus()
             Exit Sub
         End If
+        If MyDataGridView1.CurrentCell Is Nothing Then Exit Sub
 
         ColumnNo = MyDataGridView1.CurrentCell.ColumnIndex
         RowNo = MyDataGridView1.CurrentCell.RowIndex
@@ -793,7 +795,7 @@ Partial Public Class Form1
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         ' The fields are String, so 0 is stored as "0".
         Scan_AreaX1 = 0
-        Scan_AreaH1 = 0
+        Scan_AreaY1 = 0
         Scan_AreaW1 = 0
         Scan_AreaH1 = 0
 

@@ -107,6 +107,12 @@ Public Class RowTests
                      Assert.DoesNotContain(Column(F, 29)(0), Pics)
                      Assert.False(Pics.Any(AddressOf Picture))
                      Assert.True(Picture(Column(F, 29)(0)))
+
+                     ' With no current cell, ▲ and ▼ do nothing.
+                     G.CurrentCell = Nothing
+                     Raise(F.Go_up, "OnMouseUp", LeftUp())
+                     Raise(F.Go_down, "OnMouseUp", LeftUp())
+                     Assert.Equal(1, G.RowCount)
                  Finally
                      CloseApp(F)
                  End Try
