@@ -64,7 +64,7 @@ Public Class KeyDe
             ' SubText rebuilds the prefix from the highlighted modifiers and writes the row back,
             ' so opening the popup on a combo rewrites its cell and clears column 13. It also clears
             ' Label1, the key code, so that code is kept from the end of column 47 and written back.
-            Dim KeyCode As String = Mid(Form1.MyDataGridView1.Item(47, Form1.MyDataGridView1.CurrentRow.Index).Value, InStrRev(Form1.MyDataGridView1.Item(47, Form1.MyDataGridView1.CurrentRow.Index).Value, "/") + 1)
+            Dim KeyCode As String = Split(Form1.MyDataGridView1.Item(47, Form1.MyDataGridView1.CurrentRow.Index).Value, "/").Last
             SubText()
             Label1.Text = KeyCode
             Go_Datagridview_text()
