@@ -1,6 +1,6 @@
 ''' <summary>
-''' J7 the area pickers (Form2), J8 the record check (Checking_form), J9 the match test and J10
-''' the position fix, with a known picture shown on the screen by a borderless form.
+''' The area pickers (Form2), the record check (Checking_form), the match test and the position
+''' fix, with a known picture shown on the screen by a borderless form.
 ''' </summary>
 Public Class AreaTests
 

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>J2-J6 and J15: the record table's rows, cells, switches and default record, through Form1.</summary>
+''' <summary>The record table's rows, cells, switches and default record, through Form1.</summary>
 Public Class RowTests
     ''' <summary>Message box texts answered while Answering ran.</summary>
     Private ReadOnly Said As New List(Of String)

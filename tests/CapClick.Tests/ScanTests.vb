@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' J11 Test and J12 Start/Stop scanning, through Form1 as the program joins them. A borderless
+''' Test and Start/Stop scanning, through Form1 as the program joins them. A borderless
 ''' window (Target) shows a picture at a known place and notes the mouse and keys that reach it.
 ''' </summary>
 Public Class ScanTests
@@ -40,7 +40,7 @@ Public Class ScanTests
     ''' </summary>
     Private Function Prepare(ByVal Rows As Integer, ByRef T As Target) As CapClick.Form1
         ' Without a record table the start writes an empty one and adds the one fresh record. (Over
-        ' a saved table, the start's fresh record stays out of the grid under Mono: a J1 fault.)
+        ' a saved table, the start's fresh record stays out of the grid under Mono: a fault of the start.)
         If File.Exists(DataPath("System/click.csv")) Then File.Delete(DataPath("System/click.csv"))
         Dim F As CapClick.Form1 = StartApp()
         ' A message box (a failed check) is answered, so it cannot hold the run.

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Runtime.InteropServices
 
-''' <summary>J13 sound, J14 the schedule timer and J16 the PRO upgrade, through Form1 as the program runs them.</summary>
+''' <summary>Sound, the schedule timer and the PRO upgrade, through Form1 as the program runs them.</summary>
 Public Class SoundScheduleProTests
 
     <Fact>

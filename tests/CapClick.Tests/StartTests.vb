@@ -1,4 +1,4 @@
-''' <summary>J1 the start and J17 the settings kept, through Form1 as the program runs it.</summary>
+''' <summary>The start and the settings kept, through Form1 as the program runs it.</summary>
 Public Class StartTests
 
     <Fact>
