@@ -5,7 +5,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Sets up both grids, loads click.csv into ActionTable and schedule.csv into LogTable, then
+    ''' Sets up both grids, loads click.csv into ActionTable and schedule.csv into ScheduleTable, then
     ''' styles columns, sets which are editable and visible, sorts, colours the schedule rows and
     ''' adds the help tooltips. Nearly every step indexes columns by position, so it depends on the
     ''' column order of the two CSV files.
@@ -131,10 +131,10 @@ Partial Public Class Form1
         ' The same connection is reused, and schedule.csv must sit in the same folder as
         ' click.csv.
         Dim adapterS As New System.Data.Odbc.OdbcDataAdapter(sql2, conn2)
-        adapterS.Fill(LogTable)
+        adapterS.Fill(ScheduleTable)
         ' The schedule file needs at least six columns, because Columns(5) is hidden and used as
         ' the sort key below.
-        MyDataGridView2.DataSource = LogTable
+        MyDataGridView2.DataSource = ScheduleTable
 
         '■テーブル整形
         APPCorrect1 = "Table詳細設定1"

@@ -7,7 +7,6 @@ Partial Public Class Form1
 
     Private ScreenShot_img2 As Bitmap
     Private ImageStock() As Bitmap
-    '現在位置について判定する検索エリア（X、Y、幅、高さ）
 
 
     Private Sub SerchPicturesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SerchPicturesToolStripMenuItem.Click
@@ -26,7 +25,7 @@ Partial Public Class Form1
         Dim myBitmap As Bitmap
         Dim myGraphics As Graphics
 
-        Dim ScanAK As Integer
+        Dim HeadRow As Integer
 
         ' The origin only ever moves down from its current value. It ends at the leftmost and
         ' topmost screen corner, which is negative when a monitor lies left of or above the
@@ -109,14 +108,14 @@ Partial Public Class Form1
                         Dim IndexNo As Integer
                         ' Walks up to the nearest row with an empty column 7. The shift then runs
                         ' from that row down to, but not including, the next such row. If none is
-                        ' found above, the loop leaves ScanAK at -1, which is clamped to the first
+                        ' found above, the loop leaves HeadRow at -1, which is clamped to the first
                         ' row.
-                        For ScanAK = MyDataGridView1.CurrentCell.RowIndex To 0 Step -1
-                            If MyDataGridView1.Item(7, ScanAK).Value = "" Then Exit For
-                        Next ScanAK
-                        If ScanAK < 0 Then ScanAK = 0
-                        For IndexNo = ScanAK To MyDataGridView1.RowCount - 1
-                            If IndexNo <> ScanAK Then
+                        For HeadRow = MyDataGridView1.CurrentCell.RowIndex To 0 Step -1
+                            If MyDataGridView1.Item(7, HeadRow).Value = "" Then Exit For
+                        Next HeadRow
+                        If HeadRow < 0 Then HeadRow = 0
+                        For IndexNo = HeadRow To MyDataGridView1.RowCount - 1
+                            If IndexNo <> HeadRow Then
                                 If MyDataGridView1.Item(7, IndexNo).Value = "" Then
                                     Exit For
                                 End If
@@ -165,7 +164,6 @@ Partial Public Class Form1
         Dim DY = Integer.Parse(MyDataGridView1.Item(34, R1).Value)  '検索する位置のY値を変数に入れていく
         Dim DW = Integer.Parse(MyDataGridView1.Item(31, R1).Value)  '検索する位置の幅値を変数に入れていく
         Dim DH = Integer.Parse(MyDataGridView1.Item(32, R1).Value)  '検索する位置の高さ値を変数に入れていく
-        Dim dtv As Integer
         Dim htv As Integer = 0
         Dim PixcelCheck As Boolean = True
         Dim ClickAccu As Integer = Integer.Parse(MyDataGridView1.Item(23, R1).Value)
@@ -212,11 +210,10 @@ Partial Public Class Form1
             End If
             PixcelCheck = True
         Next
-        dtv = Pixcel2.Length / 4
 
         ' Match score in percent, to one decimal. With 10000 pixels and 250 mismatches this gives
         ' 100 - 250 / 10000 * 100 = 97.5.
-        MyDataGridView1.Item(27, R1).Value = Math.Round(100 - htv / dtv * 100, 1)
+        MyDataGridView1.Item(27, R1).Value = Math.Round(100 - htv / (Pixcel2.Length / 4) * 100, 1)
         ScreenShot_img2.UnlockBits(myBitmapData1)
         BMPd2.UnlockBits(myBitmapData2)
         BMPd2.Dispose()
@@ -267,14 +264,14 @@ Partial Public Class Form1
 
         ' Matches exactly only: any single differing byte gives different hashes.
         If hashValue1.SequenceEqual(hashValue2) Then
-            Than0 = True
+            Exact_Match = True
             If MyDataGridView1.Item(7, RNo1).Value <> "Sub" Then
                 HitList(0, 0) = 1
                 HitList(1, 0) = MyDataGridView1.Item(33, RNo1).Value
                 HitList(2, 0) = MyDataGridView1.Item(34, RNo1).Value
             End If
         Else
-            Than0 = False
+            Exact_Match = False
         End If
         BMPd2.Dispose()
 
@@ -421,7 +418,7 @@ Partial Public Class Form1
             If a = array1.Length Then '検索完了したら
                 MatchJudge1 = True 'トリガー 判定成立
                 If MyDataGridView1.Item(7, T_No).Value <> "Sub" Then
-                    Dim NoFind = False
+                    Dim AlreadyHit = False
                     If HitCount > 0 Then
                         For I8 = 0 To HitCount - 1
                             ' A hit whose corner falls inside an earlier hit's WW1 by HH1
@@ -429,12 +426,12 @@ Partial Public Class Form1
                             ' recorded. Mod and \ bind tighter than +, so these sums equal the
                             ' bracketed ones below.
                             If (ScanA_X + i1 Mod WW0) >= HitList(1, I8) And (ScanA_X + i1 Mod WW0) <= HitList(1, I8) + WW1 And (ScanA_Y + i1 \ WW0) >= HitList(2, I8) And (ScanA_Y + i1 \ WW0) <= HitList(2, I8) + HH1 Then
-                                NoFind = True
+                                AlreadyHit = True
                             End If
                         Next I8
                     End If
 
-                    If NoFind = False Then
+                    If AlreadyHit = False Then
                         ' ReDim Preserve can only grow the last dimension, so hits run along the
                         ' second index. Row 0 holds the hit flag, and rows 1 and 2 hold X and Y in
                         ' screen coordinates.

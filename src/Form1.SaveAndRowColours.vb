@@ -83,7 +83,7 @@ Partial Public Class Form1
 			sw.Write("D_Key_____@CapClick@_____" & D_Key1 & sw.NewLine)
 			sw.Write("D_Wait_____@CapClick@_____" & D_Wait1 & sw.NewLine)
 			sw.Write("D_Repeat_____@CapClick@_____" & D_Repeat1 & sw.NewLine)
-			sw.Write("D_ClickType_____@CapClick@_____" & D_ClickType1.ToString & sw.NewLine)
+			sw.Write("D_ClickType_____@CapClick@_____" & D_ClickType1 & sw.NewLine)
 			sw.Write("D_SearchType_____@CapClick@_____" & D_SearchType1 & sw.NewLine)
 			sw.Write("D_Stop_____@CapClick@_____" & D_Stop1 & sw.NewLine)
 			sw.Write("D_LimitType_____@CapClick@_____" & D_LimitType1 & sw.NewLine)
@@ -177,7 +177,7 @@ Partial Public Class Form1
 		Next
 
 		' The schedule table is written without the placeholder step.
-		ConvertDataTableToCsv(LogTable, FilePath01 + "data/System/schedule.csv", True)
+		ConvertDataTableToCsv(ScheduleTable, FilePath01 + "data/System/schedule.csv", True)
 	End Sub
 
 	Private Sub Form1_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing

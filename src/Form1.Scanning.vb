@@ -190,7 +190,7 @@ Partial Public Class Form1
                     Result = Buf_Engine_Area(RNo, X - ScanA_X, Y - ScanA_Y, W, H, Quality, ColorR)
                 Else
                     image_Engine2(RNo)
-                    If Than0 Then Result = 1
+                    If Exact_Match Then Result = 1
                 End If
             Else
                 Result = -1
@@ -357,10 +357,10 @@ Partial Public Class Form1
                 ' The record's Name is typed; letters, digits and spaces have key codes.
                 For Each C1 As Char In CStr(MyDataGridView1(2, RNo).Value)
                     If (Char.IsLetterOrDigit(C1) And AscW(C1) < 128) Or C1 = " "c Then
-                        If Char.IsUpper(C1) Then keybd_event(16, 0, 0, 0)
+                        If Char.IsUpper(C1) Then keybd_event(Keys.ShiftKey, 0, 0, 0)
                         keybd_event(CByte(AscW(Char.ToUpper(C1))), 0, 0, 0)
                         keybd_event(CByte(AscW(Char.ToUpper(C1))), 0, KEYEVENTF_KEYUP, 0)
-                        If Char.IsUpper(C1) Then keybd_event(16, 0, KEYEVENTF_KEYUP, 0)
+                        If Char.IsUpper(C1) Then keybd_event(Keys.ShiftKey, 0, KEYEVENTF_KEYUP, 0)
                     End If
                 Next
             Case "Reset"

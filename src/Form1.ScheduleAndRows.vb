@@ -14,16 +14,16 @@ Partial Public Class Form1
     Private Const MOUSEEVENTF_MIDDLEDOWN As Integer = &H20
 
     Private Sub DeleteTrackPictureArea1()
-        Dim SI As Integer
+        Dim RowNo As Integer
         ' Needs a current row; CurrentRow is Nothing on an empty grid.
-        SI = MyDataGridView1.CurrentRow.Index
+        RowNo = MyDataGridView1.CurrentRow.Index
 
         ' Columns 43 to 46 hold the track area W, H, X, Y. Zero here matches what Add_Rows writes
         ' for Sub and Act rows.
-        MyDataGridView1(43, SI).Value = 0
-        MyDataGridView1(44, SI).Value = 0
-        MyDataGridView1(45, SI).Value = 0
-        MyDataGridView1(46, SI).Value = 0
+        MyDataGridView1(43, RowNo).Value = 0
+        MyDataGridView1(44, RowNo).Value = 0
+        MyDataGridView1(45, RowNo).Value = 0
+        MyDataGridView1(46, RowNo).Value = 0
 
     End Sub
 
@@ -45,10 +45,8 @@ Partial Public Class Form1
             End If
         Next
         Re_Numbering3()
-        Dim BackUpFile As String
-        BackUpFile = FilePath01 & "data/log.txt"
         ' File.Delete does not throw when the file is absent, so repeated resets are fine.
-        System.IO.File.Delete(BackUpFile)
+        System.IO.File.Delete(FilePath01 & "data/log.txt")
     End Sub
 
     Private Sub Label_Schedule_Add_MouseUP(sender As Object, e As MouseEventArgs) Handles Label_Schedule_Add.MouseUp
@@ -57,7 +55,7 @@ Partial Public Class Form1
             NotStopStatus()
             Exit Sub
         End If
-        Dim dr3 As DataRow = LogTable.NewRow
+        Dim dr3 As DataRow = ScheduleTable.NewRow
         Dim sH As Integer
         Dim SM As Integer
         Try
@@ -86,7 +84,7 @@ Partial Public Class Form1
                 ' Keeps times in clock order as plain integers, e.g. 7:05 gives 705 and 23:59
                 ' gives 2359.
                 dr3(5) = sH * 100 + SM 'Sort Data
-                LogTable.Rows.Add(dr3)
+                ScheduleTable.Rows.Add(dr3)
             Else
                 MessageBox.Show("時刻を入力してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
@@ -97,7 +95,7 @@ Partial Public Class Form1
         ' After sorting, row indices no longer match the old order, so the loop below repaints
         ' every row from its own enable mark and Start/Stop value.
         MyDataGridView2.Sort(MyDataGridView2.Columns(5), System.ComponentModel.ListSortDirection.Ascending) 'Sort
-        LogTable.AcceptChanges()
+        ScheduleTable.AcceptChanges()
         MyDataGridView2.Refresh()  '再表示
 
         For ZZ As Integer = 0 To MyDataGridView2.RowCount - 1
@@ -136,9 +134,9 @@ Partial Public Class Form1
             Exit Sub
         End If
         ' Removes whichever row is current, not necessarily the one under the mouse.
-        ' The bound record is deleted, as Rows.RemoveAt leaves it in LogTable under Mono.
+        ' The bound record is deleted, as Rows.RemoveAt leaves it in ScheduleTable under Mono.
         MyDataGridView2.CurrentRow.DataBoundItem.Delete()
-        LogTable.AcceptChanges()
+        ScheduleTable.AcceptChanges()
         For ZZ As Integer = 0 To MyDataGridView2.RowCount - 1
             If MyDataGridView2.Item(0, ZZ).Value = "●" Then
                 If MyDataGridView2.Item(4, ZZ).Value = "Start" Then
@@ -163,9 +161,9 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Schedule_Set()
         '最新のスケジュールを探してtextに
-        Dim f1 As DateTime = DateTime.Now
-        Dim f2 As DateTime = DateTime.Now
-        Dim f3 As Integer = 0
+        Dim Candidate_Time As DateTime = DateTime.Now
+        Dim Nearest_Time As DateTime = DateTime.Now
+        Dim RowNo As Integer = 0
         Next_Schedule_Status = ""
         If MyDataGridView2.RowCount = 0 Then
             Schedule_Exist = False
@@ -176,23 +174,23 @@ Partial Public Class Form1
 
         ' Sentinel two days ahead. Every candidate lies within the next 24 hours, so the first
         ' enabled row always replaces it.
-        f1 = f1.AddDays(2) 'If Tomorrow schedule 
-        f2 = f1
+        Candidate_Time = Candidate_Time.AddDays(2) 'If Tomorrow schedule 
+        Nearest_Time = Candidate_Time
 
-        For f3 = 0 To MyDataGridView2.RowCount - 1
-            If MyDataGridView2.Item(0, f3).Value = "●" Then 'If Schedule is enable
+        For RowNo = 0 To MyDataGridView2.RowCount - 1
+            If MyDataGridView2.Item(0, RowNo).Value = "●" Then 'If Schedule is enable
                 ' Builds today's date with the row's hour and minute and zero seconds.
-                f1 = DateTime.Parse(DateTime.Now.Year & "," & DateTime.Now.Month & "," & DateTime.Now.Day & " " & MyDataGridView2.Item(1, f3).Value & ":" & MyDataGridView2.Item(3, f3).Value & ":" & 0)
+                Candidate_Time = DateTime.Parse(DateTime.Now.Year & "," & DateTime.Now.Month & "," & DateTime.Now.Day & " " & MyDataGridView2.Item(1, RowNo).Value & ":" & MyDataGridView2.Item(3, RowNo).Value & ":" & 0)
                 ' A time already passed today moves to tomorrow. At 14:30, a 09:00 row becomes
                 ' tomorrow 09:00, while 15:00 stays today and wins. A time equal to now stays
                 ' today.
-                If DateTime.Compare(f1, DateTime.Now) < 0 Then
-                    f1 = f1.AddDays(1)
+                If DateTime.Compare(Candidate_Time, DateTime.Now) < 0 Then
+                    Candidate_Time = Candidate_Time.AddDays(1)
                 End If
                 ' The comparison is strict, so on equal times the earlier grid row wins.
-                If DateTime.Compare(f1, f2) < 0 Then
-                    f2 = f1
-                    Next_Schedule_Status = MyDataGridView2.Item(4, f3).Value  'Start or Stop
+                If DateTime.Compare(Candidate_Time, Nearest_Time) < 0 Then
+                    Nearest_Time = Candidate_Time
+                    Next_Schedule_Status = MyDataGridView2.Item(4, RowNo).Value  'Start or Stop
                 End If
             End If
         Next
@@ -204,9 +202,9 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Label15.Text = f2.ToString("HH:mm")
+        Label15.Text = Nearest_Time.ToString("HH:mm")
         Label16.Text = ": " & Next_Schedule_Status
-        Next_Schedule_Time = f2
+        Next_Schedule_Time = Nearest_Time
         Schedule_Exist = True
     End Sub
 
@@ -216,33 +214,32 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Dim S1 As Integer = MyDataGridView2.CurrentCell.ColumnIndex
-        Dim S2 As Integer = MyDataGridView2.CurrentCell.RowIndex
+        Dim RowNo As Integer = MyDataGridView2.CurrentCell.RowIndex
 
-        Select Case S1
+        Select Case MyDataGridView2.CurrentCell.ColumnIndex
             ' Enabling repaints the row by its current Start or Stop value.
             Case 0 'Schedule Enable/Disable
-                If MyDataGridView2.Item(0, S2).Value = "●" Then
-                    MyDataGridView2.Item(0, S2).Value = "○"
-                    Schdule_Gray(S2)
+                If MyDataGridView2.Item(0, RowNo).Value = "●" Then
+                    MyDataGridView2.Item(0, RowNo).Value = "○"
+                    Schdule_Gray(RowNo)
                 Else
-                    MyDataGridView2.Item(0, S2).Value = "●"
-                    If MyDataGridView2.Item(4, S2).Value = "Start" Then
-                        Schdule_Start(S2)
+                    MyDataGridView2.Item(0, RowNo).Value = "●"
+                    If MyDataGridView2.Item(4, RowNo).Value = "Start" Then
+                        Schdule_Start(RowNo)
                     Else
-                        Schdule_Stop(S2)
+                        Schdule_Stop(RowNo)
                     End If
                 End If
             Case 4
                 ' Start/Stop toggles only on enabled rows; any mark other than ○ counts as
                 ' enabled.
-                If Not MyDataGridView2.Item(0, S2).Value = "○" Then
-                    If MyDataGridView2.Item(4, S2).Value = "Start" Then
-                        MyDataGridView2.Item(4, S2).Value = "Stop"
-                        Schdule_Stop(S2)
+                If Not MyDataGridView2.Item(0, RowNo).Value = "○" Then
+                    If MyDataGridView2.Item(4, RowNo).Value = "Start" Then
+                        MyDataGridView2.Item(4, RowNo).Value = "Stop"
+                        Schdule_Stop(RowNo)
                     Else
-                        MyDataGridView2.Item(4, S2).Value = "Start"
-                        Schdule_Start(S2)
+                        MyDataGridView2.Item(4, RowNo).Value = "Start"
+                        Schdule_Start(RowNo)
                     End If
                 End If
         End Select
@@ -314,7 +311,7 @@ Partial Public Class Form1
         End If
 
         MyDataGridView2.Sort(MyDataGridView2.Columns(5), System.ComponentModel.ListSortDirection.Ascending) 'Sort
-        LogTable.AcceptChanges()
+        ScheduleTable.AcceptChanges()
         MyDataGridView2.Refresh()  '再表示
 
         For ZZ As Integer = 0 To MyDataGridView2.RowCount - 1
@@ -349,10 +346,10 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Rno1 is written to column 48, the column the grid is sorted on. Click_W/H/X/Y are used only
+    ''' Sort_Key is written to column 48, the column the grid is sorted on. Click_W/H/X/Y are used only
     ''' for "Act" rows.
     ''' </summary>
-    Private Sub Add_Rows(ByVal Rno1 As Double, ByVal Row_Type As String,
+    Private Sub Add_Rows(ByVal Sort_Key As Double, ByVal Row_Type As String,
                          ByVal Click_W As Integer, ByVal Click_H As Integer, ByVal Click_X As Integer, ByVal Click_Y As Integer)
 
         If StopStatus = False Then
@@ -429,7 +426,7 @@ Partial Public Class Form1
                 dr2(45) = D_Track_AreaX1
                 dr2(46) = D_Track_AreaY1
                 dr2(47) = D_Keys_int1
-                dr2(48) = Rno1
+                dr2(48) = Sort_Key
                 dr2(49) = MyDataGridView1.RowCount
                 dr2(50) = D_SoundFile1 'co.50 Music SoundFile
             Case "Sub" '名前と待ち時間以外何もしない行
@@ -481,7 +478,7 @@ Partial Public Class Form1
                 dr2(45) = "0"
                 dr2(46) = "0"
                 dr2(47) = D_Keys_int1
-                dr2(48) = Rno1
+                dr2(48) = Sort_Key
                 dr2(49) = MyDataGridView1.RowCount
                 dr2(50) = ""
             Case "Act" 'アクションすればいいのでアクションのみ保存
@@ -535,7 +532,7 @@ Partial Public Class Form1
                 dr2(46) = "0"
 
                 dr2(47) = D_Keys_int1
-                dr2(48) = Rno1
+                dr2(48) = Sort_Key
                 dr2(49) = MyDataGridView1.RowCount
                 dr2(50) = "" 'co.50 Music SoundFile
         End Select
@@ -567,11 +564,9 @@ Partial Public Class Form1
         ' message is shown.
         If e.KeyData = Keys.Escape Then Exit Sub
         If StopStatus = True Then
-            Dim S1 As Integer
             ' Every Delete branch exits, so Delete never reaches the letter shortcuts below.
             If e.KeyData = Keys.Delete Then
-                S1 = MyDataGridView1.CurrentCell.ColumnIndex
-                Select Case S1
+                Select Case MyDataGridView1.CurrentCell.ColumnIndex
                     Case 12, 14, 18, 20, 22, 23, 26
                         Exit Sub
                     Case 2
@@ -597,8 +592,7 @@ Partial Public Class Form1
                 End Select
             End If
 
-            S1 = MyDataGridView1.CurrentCell.ColumnIndex
-            Select Case S1
+            Select Case MyDataGridView1.CurrentCell.ColumnIndex
                 ' On these columns letter keys do nothing.
                 Case 2, 10, 11, 17, 20, 22, 23 'Sub
 

@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public Than0 As Boolean = False
+    Public Exact_Match As Boolean = False
     ''' <summary>
     ''' A single shared instance, because new Random objects created close together can receive the
     ''' same time-based seed and repeat the same sequence.
@@ -15,7 +15,7 @@ Partial Public Class Form1
 	Private APPCorrect1 As String = ""
 
     Private ActionTable As New DataTable
-    Private LogTable As New DataTable
+    Private ScheduleTable As New DataTable
 
     Private Schedule_Status As Boolean = False
 
@@ -56,6 +56,7 @@ Partial Public Class Form1
     Public Scan_AreaW1 As String = "0"
     Public Scan_AreaH1 As String = "0"
 
+    '現在位置について判定する検索エリア（X、Y、幅、高さ）
     Private ScanA_X As Integer = 0
     Private ScanA_Y As Integer = 0
     Private ScanA_H As Integer = 0
