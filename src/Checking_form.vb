@@ -69,21 +69,21 @@ Public Class Checking_form
             pic_W_Tracking = Integer.Parse(Form1.MyDataGridView1.Item(43, ii).Value)
             pic_H_Tracking = Integer.Parse(Form1.MyDataGridView1.Item(44, ii).Value)
         End If
-        Dim pic_X_Monitoring_area As Integer = Math.Abs(virtal_screen_X - Integer.Parse(Form1.MyDataGridView1.Item(41, ii).Value))
-        Dim pic_Y_Monitoring_area As Integer = Math.Abs(virtal_screen_Y - Integer.Parse(Form1.MyDataGridView1.Item(42, ii).Value))
-        Dim pic_W_Monitoring_area As Integer = Integer.Parse(Form1.MyDataGridView1.Item(39, ii).Value)
-        Dim pic_H_Monitoring_area As Integer = Integer.Parse(Form1.MyDataGridView1.Item(40, ii).Value)
+        Dim pic_X_Search_area As Integer = Math.Abs(virtal_screen_X - Integer.Parse(Form1.MyDataGridView1.Item(41, ii).Value))
+        Dim pic_Y_Search_area As Integer = Math.Abs(virtal_screen_Y - Integer.Parse(Form1.MyDataGridView1.Item(42, ii).Value))
+        Dim pic_W_Search_area As Integer = Integer.Parse(Form1.MyDataGridView1.Item(39, ii).Value)
+        Dim pic_H_Search_area As Integer = Integer.Parse(Form1.MyDataGridView1.Item(40, ii).Value)
         ' A zero monitoring width means the whole virtual screen, placed at bitmap origin.
         If Form1.MyDataGridView1.Item(39, ii).Value = 0 Then
-            pic_X_Monitoring_area = 0
-            pic_Y_Monitoring_area = 0
-            pic_W_Monitoring_area = SystemInformation.VirtualScreen.Width
-            pic_H_Monitoring_area = SystemInformation.VirtualScreen.Height
+            pic_X_Search_area = 0
+            pic_Y_Search_area = 0
+            pic_W_Search_area = SystemInformation.VirtualScreen.Width
+            pic_H_Search_area = SystemInformation.VirtualScreen.Height
         Else
-            pic_X_Monitoring_area = Math.Abs(virtal_screen_X - Integer.Parse(Form1.MyDataGridView1.Item(41, ii).Value))
-            pic_Y_Monitoring_area = Math.Abs(virtal_screen_Y - Integer.Parse(Form1.MyDataGridView1.Item(42, ii).Value))
-            pic_W_Monitoring_area = Integer.Parse(Form1.MyDataGridView1.Item(39, ii).Value)
-            pic_H_Monitoring_area = Integer.Parse(Form1.MyDataGridView1.Item(40, ii).Value)
+            pic_X_Search_area = Math.Abs(virtal_screen_X - Integer.Parse(Form1.MyDataGridView1.Item(41, ii).Value))
+            pic_Y_Search_area = Math.Abs(virtal_screen_Y - Integer.Parse(Form1.MyDataGridView1.Item(42, ii).Value))
+            pic_W_Search_area = Integer.Parse(Form1.MyDataGridView1.Item(39, ii).Value)
+            pic_H_Search_area = Integer.Parse(Form1.MyDataGridView1.Item(40, ii).Value)
         End If
 
         ' The form covers the whole virtual screen from its top-left, so bitmap, PictureBox and
@@ -181,9 +181,9 @@ Public Class Checking_form
         ' Monitoring is drawn only when column 19 is "Yes".
         If Form1.MyDataGridView1.Item(19, Form1.MyDataGridView1.CurrentRow.Index).Value = "Yes" Then
             Dim p4 As Pen = New Pen(Color.Pink, 4)
-            _Graphics2.DrawRectangle(p4, pic_X_Monitoring_area, pic_Y_Monitoring_area, pic_W_Monitoring_area, pic_H_Monitoring_area)
+            _Graphics2.DrawRectangle(p4, pic_X_Search_area, pic_Y_Search_area, pic_W_Search_area, pic_H_Search_area)
             p4.Dispose()
-            Label3.Location = New Point(pic_X_Monitoring_area, pic_Y_Monitoring_area - 18)
+            Label3.Location = New Point(pic_X_Search_area, pic_Y_Search_area - 18)
             Label3.Visible = True
         End If
         _Graphics2.Dispose()

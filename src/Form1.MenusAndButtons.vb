@@ -415,12 +415,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MoveRow(ByVal Original_Rowindex As Integer, ByVal New_Rowindex As Integer)
-        Dim oldTable As DataTable = CType(MyDataGridView1.DataSource, DataTable)
-        Dim newTable As DataRow = oldTable.NewRow()
+        Dim table As DataTable = CType(MyDataGridView1.DataSource, DataTable)
+        Dim newRow As DataRow = table.NewRow()
         For i As Integer = 0 To MyDataGridView1.ColumnCount - 1
-            newTable(i) = MyDataGridView1(i, Original_Rowindex).Value
+            newRow(i) = MyDataGridView1(i, Original_Rowindex).Value
         Next
-        oldTable.Rows.InsertAt(newTable, New_Rowindex)
+        table.Rows.InsertAt(newRow, New_Rowindex)
         MyDataGridView1.Refresh()
         ' A copy inserted at or above the original pushes the original down by one.
         MyDataGridView1.Rows.RemoveAt(If(New_Rowindex <= Original_Rowindex, Original_Rowindex + 1, Original_Rowindex))

@@ -49,8 +49,8 @@ Partial Public Class Form1
             End If
             Dim Xtmp As Integer = 0
             MyDataGridView1.Refresh()
-            For [iN] As Integer = 0 To 12
-                Xtmp = Xtmp + MyDataGridView1.Columns([iN]).Width
+            For Col As Integer = 0 To 12
+                Xtmp = Xtmp + MyDataGridView1.Columns(Col).Width
             Next
             Me.Width = Wtmp
             Exit Sub
