@@ -104,7 +104,7 @@ Partial Public Class Form1
             Form5.Show()
 
             Dim fo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location)
-            Form5.Label1.Text = "CapClick " & fo.ProductVersion.ToString
+            Form5.Label1.Text = "CapClick " & fo.ProductVersion
             Form5.Refresh()
 
             ' The returned array includes this process, so an upper bound above 0 means another
@@ -165,7 +165,7 @@ Partial Public Class Form1
             Next R
             APPCorrect1 = ""
         Catch ex As Exception
-            APPCorrect1 &= " , " & ex.Message.ToString
+            APPCorrect1 &= " , " & ex.Message
         End Try
     End Sub
 #End Region

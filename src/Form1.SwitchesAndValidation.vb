@@ -6,7 +6,7 @@ Partial Public Class Form1
 #Region "変数定義"
 
 
-#Region "Update画面の表示/非表示状態記憶変数:578-592"
+#Region "Update画面の表示/非表示状態記憶変数"
 
 #End Region
 
@@ -242,13 +242,11 @@ Partial Public Class Form1
     ''' the next rule's head row.
     ''' </summary>
     Private Sub SubPlus1()
-        Dim A As Integer = MyDataGridView1.CurrentCell.ColumnIndex
-        Dim B As Integer = MyDataGridView1.CurrentCell.RowIndex
         Dim X As Integer = 0
         Dim Y As Integer = 0
 
         '行をさかのぼる
-        X = B
+        X = MyDataGridView1.CurrentCell.RowIndex
         ' Walks up to the rule's head row, the nearest row with an empty column 7. A cell holding
         ' Nothing also counts, because VB treats Nothing as equal to "". If no head row is found,
         ' X ends at -1 and the scan below starts at row 0.
@@ -287,14 +285,12 @@ Partial Public Class Form1
     ''' to 38 are copied from the last Act row, or from the head row if the rule has no Act yet.
     ''' </summary>
     Private Sub ActPlus1()
-        Dim A As Integer = MyDataGridView1.CurrentCell.ColumnIndex
-        Dim B As Integer = MyDataGridView1.CurrentCell.RowIndex
         Dim X As Integer = 0
         Dim Y As Integer = 0
         Dim Z As Integer = 0
 
         '行をさかのぼる
-        X = B
+        X = MyDataGridView1.CurrentCell.RowIndex
         Do While X >= 0
             If MyDataGridView1(7, X).Value = "" Then
                 Exit Do

@@ -1,7 +1,7 @@
 ' Stand-in for System.Diagnostics.Process's lookup by name under Mono, where every other Mono
 ' program is named after the runtime ("mono-sgen"), so Form1_Load's double-start check
-' (Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) never saw a second CapClick.
-' It is compiled into CapClick (namespace CapClick), so that unchanged line reaches it first; a
+' (Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) would never see a second CapClick.
+' It is compiled into CapClick (namespace CapClick), so that line reaches it first; a
 ' process counts when its name, or the assembly a Mono runtime runs in it, has the name asked for
 ' (a shell that only passes the exe on, such as xvfb-run, does not count).
 Public NotInheritable Class Process
