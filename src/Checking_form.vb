@@ -29,7 +29,7 @@ Public Class Checking_form
         PictureBox1.Controls.Add(Label5)
         ' The preview always describes the grid's current row.
         ii = Form1.MyDataGridView1.CurrentRow.Index
-        ' Each area is stored as W, H, X, Y: picture 31-34, action 35-38, monitoring 39-42,
+        ' Each area is stored as W, H, X, Y: picture 31-34, action 35-38, search 39-42,
         ' tracking 43-46. Subtracting the virtual-screen origin turns screen X 100 into bitmap X
         ' 2020 when the origin is -1920.
         Dim pic_X_step1_edit As Integer = Math.Abs(virtal_screen_X - Integer.Parse(Form1.MyDataGridView1.Item(33, ii).Value))
@@ -73,7 +73,7 @@ Public Class Checking_form
         Dim pic_Y_Search_area As Integer = Math.Abs(virtal_screen_Y - Integer.Parse(Form1.MyDataGridView1.Item(42, ii).Value))
         Dim pic_W_Search_area As Integer = Integer.Parse(Form1.MyDataGridView1.Item(39, ii).Value)
         Dim pic_H_Search_area As Integer = Integer.Parse(Form1.MyDataGridView1.Item(40, ii).Value)
-        ' A zero monitoring width means the whole virtual screen, placed at bitmap origin.
+        ' A zero search width means the whole virtual screen, placed at bitmap origin.
         If Form1.MyDataGridView1.Item(39, ii).Value = 0 Then
             pic_X_Search_area = 0
             pic_Y_Search_area = 0
@@ -178,7 +178,7 @@ Public Class Checking_form
             Label4.Location = New Point(pic_X_Tracking, pic_Y_Tracking - 18)
             Label4.Visible = True
         End If
-        ' Monitoring is drawn only when column 19 is "Yes".
+        ' The search area is drawn only when column 19 is "Yes".
         If Form1.MyDataGridView1.Item(19, Form1.MyDataGridView1.CurrentRow.Index).Value = "Yes" Then
             Dim p4 As Pen = New Pen(Color.Pink, 4)
             _Graphics2.DrawRectangle(p4, pic_X_Search_area, pic_Y_Search_area, pic_W_Search_area, pic_H_Search_area)
